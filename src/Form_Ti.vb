@@ -1,0 +1,39 @@
+Public Class Form_Ti
+
+    Private Sub Cmd_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd_Cancel.Click
+        Me.Close()
+        ' Undoes the TopMost drop made when this form was opened.
+        Form_main.TopMost = True
+    End Sub
+
+    Private Sub Cmd_Run_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd_Run.Click
+        ' Val returns 0 for blank or non-numeric text, so that gives a wait of 0 with no prompt.
+        ' The value is stored before the check, so answering No keeps it but leaves the form open.
+        SleepMilliseconds = Val(Combo_Ti.Text)
+        If SleepMilliseconds > 10000 Then
+            If MsgBox("作図待機時間が大きすぎます。本当によろしいですか?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作図待機時間確認") = MsgBoxResult.No Then Exit Sub
+        End If
+        Me.Close()
+        Form_main.TopMost = True
+    End Sub
+
+    Private Sub Form_Ti_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        ' Each preset is added only once.
+        For i = 0 To Form_Ti_List.Count - 1
+            If Combo_Ti.Items.Contains(Form_Ti_List(i)) = False Then Combo_Ti.Items.Add(Form_Ti_List(i))
+        Next
+        Combo_Ti.Text = SleepMilliseconds.ToString
+
+    End Sub
+
+    Private Sub Combo_Ti_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Combo_Ti.KeyPress
+
+        ' Lets through only digits, backspace (Chr(8)) and the decimal point.
+        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) And e.KeyChar <> "." Then
+            e.Handled = True
+        End If
+
+    End Sub
+
+End Class
