@@ -1595,7 +1595,7 @@ CatchErr:
     ''' next column.
     ''' </summary>
     Sub Col_TEXT_Cel()
-        Dim l As Long
+        Dim l As Integer
         Dim cells() As String
         Dim CUP As Integer, CRIGHT As Integer
         Dim Clm_NewText As Long
@@ -1665,7 +1665,7 @@ CatchErr:
     ''' go downward.
     ''' </summary>
     Sub Row_TEXT_Cel()
-        Dim l As Long
+        Dim l As Integer
         Dim cells() As String
         Dim CUP As Integer, CRIGHT As Integer
         Dim Clm_NewText As Long
@@ -2027,7 +2027,7 @@ CatchErr:
     ''' Gets a polyline's area centroid by making a temporary region from it through the REGION
     ''' command.
     ''' </summary>
-    Function Get_Polyline_Centroid(ByVal Obj As Object, ByVal LastSeleSet, ByRef HandleList As Object, ByVal Seido As Object, ByVal FSeido As Object, ByVal UcsBool As Object) As Object
+    Function Get_Polyline_Centroid(ByVal Obj As Object, ByVal LastSeleSet As Object, ByRef HandleList As Object, ByVal Seido As Object, ByVal FSeido As Object, ByVal UcsBool As Object) As Object
         Dim handle_str As String
         Dim AreaCentroidPoint(1) As Double
         Dim PCenter(2) As Double
@@ -2040,7 +2040,7 @@ CatchErr:
         Dim WcsCenter(2) As Double
         ' The marker radius is half of MCD times Scale. For 2 and 100 it is 100. Non-numeric text
         ' counts as 0.
-        Dim rad As Double = (Val(Form_main.Cmb_MCD.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
+        Dim rad As Double = (Val(Form_main.McdSelector.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
 
         If Form_main.Chk_Ext_Zuketu.CheckState = CheckState.Unchecked Then
             Del = vbTab
@@ -2142,7 +2142,7 @@ CatchErr:
         Dim Del As String
         Dim ZukeiText As String
         Dim WcsCenter(2) As Double
-        Dim rad As Double = (Val(Form_main.Cmb_MCD.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
+        Dim rad As Double = (Val(Form_main.McdSelector.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
 
         If Form_main.Chk_Ext_Zuketu.CheckState = CheckState.Unchecked Then
             Del = vbTab

@@ -1,6 +1,12 @@
 Module FormSet
     Public Ver As Double
     Public FramName As String
+    Public SiyoName As String
+
+    '使用者情報（サインインしているユーザー名）
+    Public Sub pass_Siyo()
+        SiyoName = Environment.UserName
+    End Sub
 
     ''' <summary>
     ''' Routes a copy to the active grid. With sender omitted, the focused control is the target.

@@ -561,7 +561,7 @@ Partial Class Form_main
 
     End Sub
 
-    Sub mnuXYZ_kaijyo_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuXYZ_kaijyo.Click
+    Sub mnuXYZ_kaijyo_Click(eventSender As Object, eventArgs As EventArgs) Handles FactorialXyzMenuItem.Click
         Un_Chk_XYZ_All()
 
     End Sub

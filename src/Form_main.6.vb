@@ -11,10 +11,10 @@ Partial Friend Class Form_main
         If sender.Checked = True Then
             ' FromOle reads these as OLE colors, with bytes in blue-green-red order rather than
             ' RGB.
-            sender.ForeColor = ColorTranslator.FromOle(vbRed)
+            sender.ForeColor = ColorTranslator.FromOle(&HFF)
             sender.BackColor = ColorTranslator.FromOle(&H80FFFF)
         Else
-            sender.ForeColor = ColorTranslator.FromOle(vbBlack)
+            sender.ForeColor = ColorTranslator.FromOle(&H0)
             sender.BackColor = ColorTranslator.FromOle(&HFFFFC0)
         End If
     End Sub

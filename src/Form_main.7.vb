@@ -59,7 +59,7 @@ Try
         Form1 = Cbo_Ext_seido.Text
         ' The format string passed to Format, so the printed digits follow the same precision as
         ' the rounding.
-        Form1_s = Marume2(Form1)
+        Form1_s = MaruFormat(Form1)
 
 
         Dim WcsM = MyGetWcsMatrix()

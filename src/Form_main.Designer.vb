@@ -123,7 +123,7 @@ Partial Class Form_main
     Friend WithEvents Opt_Ext_Aria As System.Windows.Forms.RadioButton
     Friend WithEvents Opt_Ext_length As System.Windows.Forms.RadioButton
     Friend WithEvents Opt_Ext_Text As System.Windows.Forms.RadioButton
-    Friend WithEvents Lbl_NANKYU As System.Windows.Forms.Label
+    Friend WithEvents Lbl_BRABETRA As System.Windows.Forms.Label
     Friend WithEvents Lbl_Ext_seido As System.Windows.Forms.Label
     Friend WithEvents Fra_condition As System.Windows.Forms.GroupBox
     Friend WithEvents Lbl_help As System.Windows.Forms.Label
