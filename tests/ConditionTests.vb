@@ -44,6 +44,18 @@ Public Class ConditionTests
     End Sub
 
     <Fact>
+    Public Sub HelpFile_IsACompiledHelpFileBesideTheProgram()
+        ' mnuhelp_help_Click opens Extractのヘルプ.chm in the program's own folder.
+        Dim help = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Form_main).Assembly.Location), "Extractのヘルプ.chm")
+        Assert.True(IO.File.Exists(help))
+        Dim head(3) As Byte
+        Using s = IO.File.OpenRead(help)
+            s.Read(head, 0, 4)
+        End Using
+        Assert.Equal("ITSF", Text.Encoding.ASCII.GetString(head))
+    End Sub
+
+    <Fact>
     Public Sub AboutBoxAndDialog1_OpenAndGiveTopMostBack()
         Ui.Run(Sub()
                    Dim f = Ui.Main
