@@ -2053,13 +2053,15 @@ CatchErr:
         VertPtE = Obj.Coordinate(PtMax)
 
         ' An open polyline whose first and last vertices fail the NEqual check adds an empty row
-        ' to both lists, so row positions stay aligned, and sets ZErr1.
+        ' to both lists, so row positions stay aligned, sets ZErr1 and deletes the copy it was
+        ' given; the extraction goes on.
         If Obj.Closed = False Then
             If NEqual(VertPt(0), VertPtE(0)) = False Or NEqual(VertPt(1), VertPtE(1)) = False Then
                 Lst_LwPoly.Add("")
                 Lst_DataList.Add("")
                 ZErr1 = 1
-                Return False
+                Obj.Delete()
+                Return True
             End If
         End If
 

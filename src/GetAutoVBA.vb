@@ -182,12 +182,12 @@ Module GetAutoVBA
     ''' </summary>
     Public Sub ACAD_Kaiho(GCBool As Boolean)
         If Adoc IsNot Nothing Then
-            ReleaseComObject(Adoc)
+            If IsComObject(Adoc) Then ReleaseComObject(Adoc)
             Adoc = Nothing
         End If
 
         If ACADApp IsNot Nothing Then
-            ReleaseComObject(ACADApp)
+            If IsComObject(ACADApp) Then ReleaseComObject(ACADApp)
             ACADApp = Nothing
         End If
 

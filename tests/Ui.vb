@@ -12,6 +12,8 @@ Friend NotInheritable Class Ui
 
     ''' <summary>Title of every box answered, in order.</summary>
     Public Shared ReadOnly Asked As New List(Of String)
+    ''' <summary>Message of every message box answered, in order.</summary>
+    Public Shared ReadOnly Said As New List(Of String)
 
     Private Shared ReadOnly Host As Control = StartHost()
 
@@ -58,6 +60,7 @@ Friend NotInheritable Class Ui
     Public Shared Sub Run(ByVal stepAction As Action)
         Dim err As Exception = Nothing
         Asked.Clear()
+        Said.Clear()
         Answers.Clear()
         Host.Invoke(New MethodInvoker(Sub()
                                           Try
@@ -79,8 +82,19 @@ Friend NotInheritable Class Ui
             If Not f.Modal Then Continue For
             Dim a As String() = If(Answers.Count > 0, Answers.Dequeue(), New String() {"Cancel", Nothing})
             Asked.Add(f.Text)
+            Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If message IsNot Nothing Then Said.Add(CStr(message.GetValue(f)))
             For Each c As Control In f.Controls
                 If TypeOf c Is TextBox AndAlso a(1) IsNot Nothing Then c.Text = a(1)
+                ' The CAD's pick list: the objects are picked in the order given, by handle.
+                If TypeOf c Is ListBox AndAlso a(1) IsNot Nothing Then
+                    Dim list = CType(c, ListBox)
+                    For Each h In a(1).Split(","c)
+                        For i = 0 To list.Items.Count - 1
+                            If list.Items(i).ToString().StartsWith(h & vbTab) Then list.SetSelected(i, True)
+                        Next
+                    Next
+                End If
             Next
             Dim pressed = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = a(0))
             If pressed Is Nothing Then pressed = f.Controls.OfType(Of Button).Last()
