@@ -110,4 +110,29 @@ Public Class StartAndSettingsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SecondCopy_SaysItIsRunningAndEnds()
+        ' Two copies as a user starts them (bash start): through a launcher named after the program.
+        Dim folder = Path.GetDirectoryName(IniPath)
+        Dim launcher = Path.Combine(folder, "Extract")
+        File.Copy(Process.GetCurrentProcess().MainModule.FileName, launcher, True)
+        Dim start As New ProcessStartInfo(launcher, "Extract.exe") With {.WorkingDirectory = folder, .UseShellExecute = False}
+        Using first = Process.Start(start)
+            Try
+                Threading.Thread.Sleep(3000)
+                Using second = Process.Start(start)
+                    ' Its message box, titled with the program's name, is answered with Enter.
+                    Dim find = Process.Start(New ProcessStartInfo("timeout", "20 xdotool search --sync --onlyvisible --name ^Extract$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim box = find.StandardOutput.ReadLine()
+                    Assert.NotNull(box)
+                    Process.Start("xdotool", "windowfocus " & box & " key Return").WaitForExit()
+                    Assert.True(second.WaitForExit(10000))
+                    Assert.False(first.HasExited)
+                End Using
+            Finally
+                first.Kill()
+            End Try
+        End Using
+    End Sub
+
 End Class
