@@ -215,7 +215,7 @@ Namespace AcadStandIn
             put(0, "DICTIONARY") : put(5, "C") : put(100, "AcDbDictionary")
             put(0, "ENDSEC")
             put(0, "EOF")
-            File.WriteAllText(path, sb.ToString(), Encoding.Default)
+            File.WriteAllText(path, sb.ToString(), New UTF8Encoding(False))
         End Sub
 
         Private Shared Function IsReal(ByVal code As Integer) As Boolean
