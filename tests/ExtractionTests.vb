@@ -1,7 +1,5 @@
 Public Class ExtractionTests
 
-    Private Const T As String = "|"
-
     <Fact>
     Public Sub Text_PutsEachKindInTheGridGroupedByKind()
         Ui.Run(Sub()
