@@ -8,11 +8,11 @@ Public Class Form_Ti
 
     Private Sub Cmd_Run_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd_Run.Click
         ' Val returns 0 for blank or non-numeric text, so that gives a wait of 0 with no prompt.
-        ' The value is stored before the check, so answering No keeps it but leaves the form open.
-        SleepMilliseconds = Val(Combo_Ti.Text)
-        If SleepMilliseconds > 10000 Then
+        ' The value is stored only after the check, so answering No keeps the old one and leaves the form open.
+        If Val(Combo_Ti.Text) > 10000 Then
             If MsgBox("作図待機時間が大きすぎます。本当によろしいですか?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作図待機時間確認") = MsgBoxResult.No Then Exit Sub
         End If
+        SleepMilliseconds = Val(Combo_Ti.Text)
         Me.Close()
         Form_main.TopMost = True
     End Sub

@@ -64,7 +64,10 @@ Public Class ConditionTests
                    Dim about = My.MyProject.Forms.AboutBox1
                    Assert.True(about.Visible)
                    Assert.False(f.TopMost)
-                   Assert.Contains("Extract", about.Lbl_Info.Text)
+                   ' Title, version, copyright, company, a blank line and the description.
+                   Dim lines = about.Lbl_Info.Text.Split({vbCrLf}, StringSplitOptions.None)
+                   Assert.Equal({"Extract", "Copyright © BRABETRA", "BRABETRA", ""}, {lines(0), lines(2), lines(3), lines(4)})
+                   Assert.NotEmpty(lines(5))
                    about.OKButton.PerformClick()
                    Assert.True(f.TopMost)
 

@@ -89,24 +89,30 @@ Public Class StartAndSettingsTests
                    GetType(Form_Ti).GetMethod("Combo_Ti_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ti, {ti.Combo_Ti, letter})
                    Assert.True(letter.Handled)
 
-                   ' Over 10000 asks first; No keeps the form open.
-                   ti.Combo_Ti.Text = "20000"
-                   Ui.Answer("No")
-                   ti.Cmd_Run.PerformClick()
-                   Assert.Equal({"作図待機時間確認"}, Ui.Asked.ToArray())
-                   Assert.True(ti.Visible)
-
                    ti.Combo_Ti.Text = "500"
                    ti.Cmd_Run.PerformClick()
                    Assert.Equal(500, Extract_VBA.SleepMilliseconds)
                    Assert.True(f.TopMost)
                    Assert.False(ti.Visible)
 
+                   ' Over 10000 asks first; No keeps the form open and the old value, which Cancel then keeps.
                    f.mnu_Set_Ti.PerformClick()
                    ti = My.MyProject.Forms.Form_Ti
-                   ti.Combo_Ti.Text = "700"
+                   ti.Combo_Ti.Text = "20000"
+                   Ui.Answer("No")
+                   ti.Cmd_Run.PerformClick()
+                   Assert.Equal({"作図待機時間確認"}, Ui.Asked.ToArray())
+                   Assert.True(ti.Visible)
                    ti.Cmd_Cancel.PerformClick()
                    Assert.Equal(500, Extract_VBA.SleepMilliseconds)
+
+                   ' Yes takes it.
+                   f.mnu_Set_Ti.PerformClick()
+                   ti = My.MyProject.Forms.Form_Ti
+                   ti.Combo_Ti.Text = "20000"
+                   Ui.Answer("Yes")
+                   ti.Cmd_Run.PerformClick()
+                   Assert.Equal(20000, Extract_VBA.SleepMilliseconds)
                End Sub)
     End Sub
 
