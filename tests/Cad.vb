@@ -1,11 +1,9 @@
 Imports System.IO
-Imports System.Reflection
 Imports AcadStandIn
 
 ''' <summary>
-''' Runs an extraction against the CAD stand-in's drawing, from the point where 図形を選択 has the
-''' CAD attached: the option's own condition and extraction steps of Form_main, in the order of
-''' Cmd_Ext_Acad_Click, with the picks made in the stand-in's window.
+''' Runs an extraction against the CAD stand-in's drawing as a user does: 図形を選択 pressed while
+''' the CAD runs, and the picks made in the stand-in's window.
 ''' </summary>
 Friend NotInheritable Class Cad
 
@@ -28,40 +26,30 @@ Friend NotInheritable Class Cad
         End Get
     End Property
 
-    ''' <summary>Picks the objects by handle (none: the pick is cancelled) and runs the checked option.</summary>
+    ''' <summary>Picks the objects by handle (none: the pick is cancelled) and presses 図形を選択 with the CAD running.</summary>
     Public Shared Sub Extract(ParamArray picks() As String)
-        Dim f = Ui.Main
         If picks.Length = 0 Then Ui.Answer("Cancel") Else Ui.Answer("OK", String.Join(",", picks))
-        Extract_VBA.ErrNo = 0
-        GetAutoVBA.ACADApp = CreateObject("AutoCAD.Application")
-        GetAutoVBA.ACADApp.Visible = True
-        Assert.NotNull(GetAutoVBA.GetActiveDocument())
-        Assert.NotNull(GetAutoVBA.GetDWGName())
-        GetAutoVBA.ACAD_Activate()
-        Try
-            Steps("Text_cond")
-            If f.Opt_Ext_Text.Checked Then Steps("Cmd_Text_VBA")
-            If f.Opt_Ext_length.Checked Then Steps("measu_cond", "Cmd_measu_VBA")
-            If f.Opt_Ext_XYZ.Checked Then Steps("XYZ_cond", "Cmd_XYZ_VBA")
-            If f.Opt_Ext_Aria.Checked Then Steps("AREA_cond", "Cmd_AREA_VBA")
-            If f.Opt_Ext_Dim.Checked Then
-                Steps("Dim_cond")
-                Acad_Vba_Tool.DXFout_S_VBA("2000", "True", CInt(f.Cbo_Ext_seido.Text))
-                If Acad_Vba_Tool.GetDXFVBA = 0 Then Return
-                Extract_VBA.Obj_Listup()
-                Steps("Cmd_DIM")
-            End If
-            If f.Opt_Ext_Zu.Checked Then Steps("Zushin_cond", "Cmd_Zushin_VBA")
-        Finally
-            GetAutoVBA.ACAD_Kaiho(False)
-        End Try
+        Using acad = Running("acad")
+            Try
+                Ui.Main.Cmd_Ext_Acad.PerformClick()
+                Assert.DoesNotContain("図形取得エラー", Ui.Asked)
+            Finally
+                acad.Kill()
+                acad.WaitForExit()
+            End Try
+        End Using
     End Sub
 
-    Private Shared Sub Steps(ParamArray names() As String)
-        For Each n In names
-            GetType(Form_main).GetMethod(n, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Ui.Main, Nothing)
-        Next
-    End Sub
+    ''' <summary>Starts the CAD stand-in as `bash start` does, through a copy of the Mono launcher of this name.</summary>
+    Public Shared Function Running(ByVal name As String) As Process
+        Dim launcher = Path.Combine(Folder, name)
+        If Not File.Exists(launcher) Then File.Copy(Process.GetCurrentProcess().MainModule.FileName, launcher)
+        Dim p = Process.Start(New ProcessStartInfo(launcher, "acad.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False})
+        Do Until Process.GetProcessesByName(name).Length > 0
+            Threading.Thread.Sleep(50)
+        Loop
+        Return p
+    End Function
 
     ''' <summary>The grid's rows from the top, each row's cells joined by "|", up to the first empty row.</summary>
     Public Shared Function Rows() As List(Of String)

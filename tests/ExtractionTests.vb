@@ -150,7 +150,7 @@ Public Class ExtractionTests
     End Sub
 
     <Fact>
-    Public Sub NothingPicked_LeavesTheGridAsItWas()
+    Public Sub NothingPickedOrNoKindTicked_LeavesTheGridAsItWas()
         Ui.Run(Sub()
                    Dim f = Ui.Main
                    Cad.Open()
@@ -158,6 +158,12 @@ Public Class ExtractionTests
                    f.DataGridView1(0, 0).Value = "kept"
                    Cad.Extract()
                    Assert.Equal(1, Extract_VBA.cancel1)
+                   Assert.Equal({"kept"}, Cad.Rows())
+
+                   Cad.Choose(f.Opt_Ext_length)
+                   f.DataGridView1(0, 0).Value = "kept"
+                   Cad.Extract()
+                   Assert.Equal("長さの抽出項目が選択されてません、項目を選択してください", Ui.Said.Last())
                    Assert.Equal({"kept"}, Cad.Rows())
                End Sub)
     End Sub
@@ -172,13 +178,8 @@ Public Class ExtractionTests
                    Assert.Equal("AutoCAD(R版)が起動していません。", Ui.Said.Last())
 
                    ' A CAD of the LT grade, found by its process name, is refused before any connection.
-                   Dim launcher = IO.Path.Combine(Cad.Folder, "acadlt")
-                   IO.File.Copy(Process.GetCurrentProcess().MainModule.FileName, launcher, True)
-                   Using lt = Process.Start(New ProcessStartInfo(launcher, "acad.exe") With {.WorkingDirectory = Cad.Folder, .UseShellExecute = False})
+                   Using lt = Cad.Running("acadlt")
                        Try
-                           Do Until Process.GetProcessesByName("acadlt").Length > 0
-                               Threading.Thread.Sleep(50)
-                           Loop
                            Ui.Answer("OK")
                            f.Cmd_Ext_Acad.PerformClick()
                            Assert.Equal("LTまたはLiteには対応していません。", Ui.Said.Last())

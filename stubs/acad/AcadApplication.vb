@@ -163,6 +163,7 @@ Namespace AcadStandIn
                 New DxfPair(10, CDbl(center(0)).ToString("R", inv)), New DxfPair(20, CDbl(center(1)).ToString("R", inv)),
                 New DxfPair(30, CDbl(center(2)).ToString("R", inv)), New DxfPair(40, radius.ToString("R", inv))})
             Dwg.Add(e)
+            AcadApplication.Window.ShowAll()
             Return e
         End Function
     End Class

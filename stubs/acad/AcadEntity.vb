@@ -118,21 +118,26 @@ Namespace AcadStandIn
 
         Public ReadOnly Property Center As Double()
             Get
-                Return Pt(10)
+                Return WcsPt(10)
             End Get
         End Property
 
         Public ReadOnly Property InsertionPoint As Double()
             Get
-                Return Pt(10)
+                Return WcsPt(10)
             End Get
         End Property
 
         Public ReadOnly Property TextAlignmentPoint As Double()
             Get
-                Return Pt(11)
+                Return WcsPt(11)
             End Get
         End Property
+
+        ''' <summary>The point in the WCS: a CIRCLE, ARC, TEXT, ATTRIB or INSERT keeps it in its OCS, an MTEXT in the WCS.</summary>
+        Private Function WcsPt(ByVal code As Integer) As Double()
+            Return If(DxfType = "MTEXT", Pt(code), Geo.OcsToWcs(Pt(code), Normal))
+        End Function
 
         ''' <summary>AcAlignment from the horizontal (72) and vertical (73) justification.</summary>
         Public ReadOnly Property Alignment As Integer
@@ -432,6 +437,7 @@ Namespace AcadStandIn
 
         Public Sub Delete()
             Doc.Entities.Remove(Me)
+            AcadApplication.Window.ShowAll()
         End Sub
 
         Public Function Copy() As AcadEntity
