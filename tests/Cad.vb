@@ -29,27 +29,31 @@ Friend NotInheritable Class Cad
     ''' <summary>Picks the objects by handle (none: the pick is cancelled) and presses 図形を選択 with the CAD running.</summary>
     Public Shared Sub Extract(ParamArray picks() As String)
         If picks.Length = 0 Then Ui.Answer("Cancel") Else Ui.Answer("OK", String.Join(",", picks))
-        Using acad = Running("acad")
+        WhileRunning("acad", Sub()
+                                 Ui.Main.Cmd_Ext_Acad.PerformClick()
+                                 Assert.DoesNotContain("図形取得エラー", Ui.Asked)
+                             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the step while the CAD stand-in runs as `bash start` starts it, through a copy of the Mono
+    ''' launcher of this name, and ends the stand-in after it.
+    ''' </summary>
+    Public Shared Sub WhileRunning(ByVal name As String, ByVal stepAction As Action)
+        Dim launcher = Path.Combine(Folder, name)
+        If Not File.Exists(launcher) Then File.Copy(Process.GetCurrentProcess().MainModule.FileName, launcher)
+        Using p = Process.Start(New ProcessStartInfo(launcher, "acad.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False})
             Try
-                Ui.Main.Cmd_Ext_Acad.PerformClick()
-                Assert.DoesNotContain("図形取得エラー", Ui.Asked)
+                Do Until Process.GetProcessesByName(name).Length > 0
+                    Threading.Thread.Sleep(50)
+                Loop
+                stepAction()
             Finally
-                acad.Kill()
-                acad.WaitForExit()
+                p.Kill()
+                p.WaitForExit()
             End Try
         End Using
     End Sub
-
-    ''' <summary>Starts the CAD stand-in as `bash start` does, through a copy of the Mono launcher of this name.</summary>
-    Public Shared Function Running(ByVal name As String) As Process
-        Dim launcher = Path.Combine(Folder, name)
-        If Not File.Exists(launcher) Then File.Copy(Process.GetCurrentProcess().MainModule.FileName, launcher)
-        Dim p = Process.Start(New ProcessStartInfo(launcher, "acad.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False})
-        Do Until Process.GetProcessesByName(name).Length > 0
-            Threading.Thread.Sleep(50)
-        Loop
-        Return p
-    End Function
 
     ''' <summary>The grid's rows from the top, each row's cells joined by "|", up to the first empty row.</summary>
     Public Shared Function Rows() As List(Of String)

@@ -178,15 +178,11 @@ Public Class ExtractionTests
                    Assert.Equal("AutoCAD(R版)が起動していません。", Ui.Said.Last())
 
                    ' A CAD of the LT grade, found by its process name, is refused before any connection.
-                   Using lt = Cad.Running("acadlt")
-                       Try
-                           Ui.Answer("OK")
-                           f.Cmd_Ext_Acad.PerformClick()
-                           Assert.Equal("LTまたはLiteには対応していません。", Ui.Said.Last())
-                       Finally
-                           lt.Kill()
-                       End Try
-                   End Using
+                   Cad.WhileRunning("acadlt", Sub()
+                                                  Ui.Answer("OK")
+                                                  f.Cmd_Ext_Acad.PerformClick()
+                                                  Assert.Equal("LTまたはLiteには対応していません。", Ui.Said.Last())
+                                              End Sub)
                End Sub)
     End Sub
 
