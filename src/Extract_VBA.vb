@@ -231,8 +231,8 @@ CatchErr:
             If i Mod 2 <> 1 Then
                 ' This case stops at the next entity's code-0 pair (j <> 0), so only code-1 values
                 ' of the current entity, up to 19 pairs, are taken.
-                If (Trim(Lst_ENTITIE(i)) = "0" And Trim(Lst_ENTITIE(i + 1)) = "TEXT") Or
-                    Trim(Lst_ENTITIE(i + 1)) = "MTEXT" Then
+                If Trim(Lst_ENTITIE(i)) = "0" And (Trim(Lst_ENTITIE(i + 1)) = "TEXT" Or
+                    Trim(Lst_ENTITIE(i + 1)) = "MTEXT") Then
                     k = i
                     For j = 0 To 18 Step +1
                         If Trim(Lst_ENTITIE(k + (j * 2))) = "1" Then
@@ -1681,8 +1681,9 @@ CatchErr:
         CUP = dgv1.CurrentCellAddress.Y
         CRIGHT = dgv1.CurrentCellAddress.X
         Clm_NewText = Lst_DataList.Count + CRIGHT - 1
+        ' Only the columns added here get the ColWid width and the alignment settings.
+        Clm_Back = dgv1.ColumnCount
         If Clm_NewText >= dgv1.ColumnCount Then
-            Clm_Back = dgv1.ColumnCount
             dgv1.ColumnCount = Clm_NewText + 1
         End If
 
@@ -1695,7 +1696,7 @@ CatchErr:
         For l = 0 To Lst_DataList.Count - 1 Step +1
             cells = Split(Lst_DataList(l), vbTab)
             Clm_NewText = (CUP + UBound(cells))
-            If Clm_NewText <= dgv1.RowCount Then
+            If Clm_NewText < dgv1.RowCount Then
                 Clm_NewText = dgv1.RowCount
                 For m = 0 To UBound(cells)
                     dgv1(CRIGHT + l, CUP + m).Value = cells(m)
@@ -2126,6 +2127,13 @@ CatchErr:
                 ZErr1 = 1
                 Return False
             End If
+        Else
+            ' The REGION command made no region: an empty row keeps the rows aligned, as for an
+            ' open polyline, and the copy is deleted.
+            Lst_LwPoly.Add("")
+            Lst_DataList.Add("")
+            ZErr1 = 1
+            Obj.Delete()
         End If
 
         Return True
@@ -2211,7 +2219,9 @@ CatchErr:
             NewText0 = ""
             For Rw = 0 To ColCount - 1 Step +1
                 NewText = TableObj.GetText(Clm, Rw)
-                Add_Text(NewText, NewText0)
+                ' Every cell after the first adds a tab, even when the cells before it are empty,
+                ' so each value keeps its column.
+                NewText0 = If(Rw = 0, NewText, NewText0 & vbTab & NewText)
             Next
             Lst_Table.Add(NewText0)
             Lst_DataList.Add(NewText0)

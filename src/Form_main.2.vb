@@ -34,7 +34,9 @@ Partial Class Form_main
 
         ' Sizes below are written for 120 DPI and scaled by this rate. At 96 DPI the rate is 0.8,
         ' so a 100 px column becomes 80 px. At 144 DPI it is 1.2, giving 120 px.
-        DPIHRate = Me.Panel1.CreateGraphics().DpiX / 120
+        Using g = Me.Panel1.CreateGraphics()
+            DPIHRate = g.DpiX / 120
+        End Using
 
         With DataGridView1      'ポリライン座標データグリッド
 
@@ -291,9 +293,9 @@ Partial Class Form_main
 
             ' The grid is hidden while it is resized so it redraws once instead of on each change.
             .Visible = False
-            ' For example, a form width of 490 gives a grid width of 290. Below 240 the grid width
-            ' stays at 290.
-            If Me.Width >= 240 Then   '幅240以上ならフォーム幅－200
+            ' For example, a form width of 490 gives a grid width of 290. Below 490 the grid width
+            ' stays at 290, which equals 490 - 200.
+            If Me.Width >= 490 Then   '幅490以上ならフォーム幅－200
                 .Width = Me.Width - 200   'STATICフレームのサイズ分
             Else        'では
                 .Width = 290            '290でグリッド幅を保持

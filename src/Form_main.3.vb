@@ -396,6 +396,7 @@ line9:
                 For iiii = 0 To UBound(jCols)
                     ' Pb_col counts cells written in this row and gives the target column,
                     ' independent of the tab and comma indexes.
+                    jCols(iiii) = Trim(jCols(iiii))
                     If TypeOf Grid(row_ok + Pb_col, col_ok + i) Is DataGridViewCheckBoxCell Then
                         If Not (jCols(iiii) = "FALSE" Or jCols(iiii) = "TRUE" Or jCols(iiii) = "False" Or jCols(iiii) = "True") Then
                             MsgBox("チェックボックスに基準外の値を貼り付けようとしています。")

@@ -205,8 +205,9 @@ Err_:
         With Grid
             For i = Coli To Coln
                 ' Width is an integer, so the Single value is rounded on assignment. Only the
-                ' columns of the block are changed.
-                .Columns(i).Width = Min
+                ' columns of the block are changed; the width is held between the column's
+                ' MinimumWidth and 65536, the range a column takes.
+                .Columns(i).Width = Math.Min(Math.Max(Min, .Columns(i).MinimumWidth), 65536)
             Next i
         End With
     End Sub
@@ -551,7 +552,8 @@ Err_:
             UpCnt = 0
             If selRow <> 0 AndAlso (.Item(selCol, selRow - 1).Selected Or selRow = .RowCount - 1) Then
                 ty = selRow
-                yy = selRow
+                ' The bottom found by the down walk stays.
+                If RowReg = False Then yy = selRow
                 RowReg = True
                 Do While .Item(selCol, selRow - UpCnt).Selected
                     If .Item(selCol, selRow - UpCnt).Selected Then
@@ -590,7 +592,8 @@ Err_:
             LeftCnt = 0
             If selCol <> 0 AndAlso (.Item(selCol - 1, selRow).Selected Or selCol = .ColumnCount - 1) Then
                 tx = selCol
-                yx = selCol
+                ' The right end found by the right walk stays.
+                If ColReg = False Then yx = selCol
                 ColReg = True
                 Do While .Item(selCol - LeftCnt, selRow).Selected
                     If .Item(selCol - LeftCnt, selRow).Selected Then

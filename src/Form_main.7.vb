@@ -30,10 +30,11 @@ Partial Friend Class Form_main
             Try
                 ' AutoCAD raises an error when a selection set with this name already exists. The
                 ' Catch deletes the leftover set so that the next run can create it, and cancels
-                ' this run.
+                ' this run, deleting the set just picked as well.
                 ss2020 = GetAutoVBA.Adoc.SelectionSets.Add("MK_VBA_LastSelection_Set009")
             Catch ex As Exception
                 GetAutoVBA.Adoc.SelectionSets("MK_VBA_LastSelection_Set009").Delete()
+                ss.Delete()
                 cancel1 = 1
                 Exit Sub
             End Try
@@ -140,8 +141,12 @@ Try
                         Else
                             Call Ext_measu_Poly_Kukan_VBA(Obj, Form1, Form1_s)
 
-                            ' A non-zero Err10 from the segment routine stops the extraction.
+                            ' A non-zero Err10 from the segment routine stops the extraction:
+                            ' the run is cancelled, the set deleted and the undo mark closed.
                             If Err10 <> 0 Then
+                                cancel1 = 1
+                                ss.Delete()
+                                GetAutoVBA.Adoc.EndUndoMark()
                                 Exit Sub
                             End If
                         End If
@@ -414,6 +419,8 @@ Try
                             ' ｴﾗｰの場合
                             ErrNo = MsgBox("楕円長取得に失敗しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_2」", MsgBoxStyle.Question, "エラーが発生しました")
                             cancel1 = 1
+                            ss.Delete()
+                            GetAutoVBA.Adoc.EndUndoMark()
                             Exit Sub
                         End If
 
@@ -446,6 +453,8 @@ Try
                             ' ｴﾗｰの場合
                             ErrNo = MsgBox("スプライン長取得に失敗しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_3」", MsgBoxStyle.Question, "エラーが発生しました")
                             cancel1 = 1
+                            ss.Delete()
+                            GetAutoVBA.Adoc.EndUndoMark()
                             Exit Sub
                         End If
 
@@ -480,6 +489,9 @@ Try
                                     ' ｴﾗｰの場合
                                     ErrNo = MsgBox("予期せぬエラーが発生しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_4」", MsgBoxStyle.Question, "エラーが発生しました")
                                     cancel1 = 1
+                                    ss.Delete()
+                                    If Not ss2020 Is Nothing Then ss2020.Delete()
+                                    GetAutoVBA.Adoc.EndUndoMark()
                                     Exit Sub
                                 End If
                             End If

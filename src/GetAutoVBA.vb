@@ -51,8 +51,9 @@ Module GetAutoVBA
 
                     Dim vspl() As String
                     ' The grade is taken from the third space-separated word of the main window
-                    ' title and cut to "LT" when it starts with that.
-                    vspl = Split(p.MainWindowTitle, " ")
+                    ' title and cut to "LT" when it starts with that. The padding gives a title of
+                    ' fewer than three words (no main window yet) an empty grade.
+                    vspl = Split(p.MainWindowTitle & "  ", " ")
                     If vspl(2).Length <= 3 Then
                         GRADE = Microsoft.VisualBasic.Left(vspl(2), 3)
                     Else
@@ -70,8 +71,9 @@ Module GetAutoVBA
 
                     Dim vspl() As String
                     ' Here the grade is the second word of the title, cut to "Lite" or "Pro" when
-                    ' it starts with either.
-                    vspl = Split(p.MainWindowTitle, " ")
+                    ' it starts with either. The padding gives a title of one word or none an empty
+                    ' grade.
+                    vspl = Split(p.MainWindowTitle & " ", " ")
                     If vspl(1).Length <= 4 Then
                         GRADE = Microsoft.VisualBasic.Left(vspl(1), 4)
                     Else

@@ -8,6 +8,12 @@ Public Class ExtractionTests
                    Cad.Choose(f.Opt_Ext_Text, f.Chk_Form_Text, f.Chk_Form_MText, f.Chk_Form_name, f.Chk_Form_atai, f.Chk_Ext_hyou, f.Chk_Form_MLeader)
                    Cad.Extract("108", "103", "102", "107", "100")
                    Assert.Equal({"ABC", "\H2.5;\C1;赤い文字\P二行目", "図面名称", "\W0.8;設計者", "A-001|2026-12-15", "品名|数量", "ボルト|12", "引出線の文字"}, Cad.Rows())
+
+                   ' A table cell left empty keeps its column.
+                   Cad.Open("  1" & vbCrLf & "ボルト", "  1" & vbCrLf)
+                   Cad.Choose(f.Opt_Ext_Text, f.Chk_Ext_hyou)
+                   Cad.Extract("107")
+                   Assert.Equal({"品名|数量", "|12"}, Cad.Rows())
                End Sub)
     End Sub
 
@@ -50,6 +56,14 @@ Public Class ExtractionTests
                    Cad.Choose(f.Opt_Ext_length, f.Chk_leng_Poly, f.Chk_PolyKL)
                    Cad.Extract("10A", "10B")
                    Assert.Equal({"10.0000|10.0000|15.7080|10.0000", "10.0000|5.0000"}, Cad.Rows())
+
+                   ' A half circle from (10,5) to (11,11) is refused as error 10, and the run is cancelled.
+                   Cad.Open("10" & vbCrLf & " 20" & vbCrLf & "5" & vbCrLf & "  0",
+                            String.Join(vbCrLf, "10", " 20", "5", " 42", "1", " 10", "11", " 20", "11", "  0"))
+                   Cad.Choose(f.Opt_Ext_length, f.Chk_leng_Poly, f.Chk_PolyKL)
+                   Cad.Extract("10B")
+                   Assert.Contains("エラー「10」", Ui.Said.Last())
+                   Assert.Equal(1, Extract_VBA.cancel1)
 
                    ' Rounded half away from zero to 精度 places.
                    Cad.Choose(f.Opt_Ext_length, f.Chk_leng_arc)
@@ -98,6 +112,16 @@ Public Class ExtractionTests
                    f.Chk_PSort.Checked = True
                    Cad.Extract("10D")
                    Assert.Equal({"0.0000|0.0000|0.0000", "3.0000|4.0000|0.0000", "3.0000|4.0000|12.0000"}, Cad.Rows())
+
+                   ' 横へ from the second last row: the grid grows to hold the entry's last cell.
+                   Cad.Choose(f.Opt_Ext_XYZ, f.Chk_XYZ_Point)
+                   f.Chk_Ext_ketu.Checked = False
+                   f.Opt_Ext_Col.Checked = True
+                   f.DataGridView1.CurrentCell = f.DataGridView1(0, 48)
+                   Cad.Extract("112")
+                   Assert.DoesNotContain("エラーが発生しました", Ui.Asked)
+                   Assert.Equal(51, f.DataGridView1.RowCount)
+                   Assert.Equal({"7.0000", "8.0000"}, {f.DataGridView1(0, 48).Value, f.DataGridView1(0, 49).Value})
                End Sub)
     End Sub
 
@@ -183,6 +207,14 @@ Public Class ExtractionTests
                                                   f.Cmd_Ext_Acad.PerformClick()
                                                   Assert.Equal("LTまたはLiteには対応していません。", Ui.Said.Last())
                                               End Sub)
+
+                   ' A CAD whose grade is read from its window title is still found while it has no window.
+                   For Each name In {"gcad", "bricscad"}
+                       Cad.WhileRunning(name, Sub()
+                                                  GetAutoVBA.com_Acad()
+                                                  Assert.Equal({name, ""}, {GetAutoVBA.ProcName, GetAutoVBA.GRADE})
+                                              End Sub)
+                   Next
                End Sub)
     End Sub
 

@@ -81,6 +81,11 @@ Public Class GridTests
                    Ui.Answer("OK", "55")
                    Ui.Main.mnuEdit_Col.PerformClick()
                    Assert.Equal({55, 55, before}, {g.Columns(1).Width, g.Columns(2).Width, g.Columns(3).Width})
+
+                   ' Above 0.5 but below the narrowest a column can be: the narrowest is set.
+                   Ui.Answer("OK", "2")
+                   Ui.Main.mnuEdit_Col.PerformClick()
+                   Assert.Equal(g.Columns(1).MinimumWidth, g.Columns(1).Width)
                End Sub)
     End Sub
 
