@@ -141,13 +141,11 @@ Try
                         Else
                             Call Ext_measu_Poly_Kukan_VBA(Obj, Form1, Form1_s)
 
-                            ' A non-zero Err10 from the segment routine stops the extraction:
-                            ' the run is cancelled, the set deleted and the undo mark closed.
+                            ' A non-zero Err10 from the segment routine cancels the run and leaves
+                            ' the loop for the cleanup below it.
                             If Err10 <> 0 Then
                                 cancel1 = 1
-                                ss.Delete()
-                                GetAutoVBA.Adoc.EndUndoMark()
-                                Exit Sub
+                                Exit For
                             End If
                         End If
                     Else
@@ -419,9 +417,7 @@ Try
                             ' ｴﾗｰの場合
                             ErrNo = MsgBox("楕円長取得に失敗しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_2」", MsgBoxStyle.Question, "エラーが発生しました")
                             cancel1 = 1
-                            ss.Delete()
-                            GetAutoVBA.Adoc.EndUndoMark()
-                            Exit Sub
+                            Exit For
                         End If
 
                     Else
@@ -453,9 +449,7 @@ Try
                             ' ｴﾗｰの場合
                             ErrNo = MsgBox("スプライン長取得に失敗しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_3」", MsgBoxStyle.Question, "エラーが発生しました")
                             cancel1 = 1
-                            ss.Delete()
-                            GetAutoVBA.Adoc.EndUndoMark()
-                            Exit Sub
+                            Exit For
                         End If
 
                     End If
@@ -489,10 +483,7 @@ Try
                                     ' ｴﾗｰの場合
                                     ErrNo = MsgBox("予期せぬエラーが発生しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_4」", MsgBoxStyle.Question, "エラーが発生しました")
                                     cancel1 = 1
-                                    ss.Delete()
-                                    If Not ss2020 Is Nothing Then ss2020.Delete()
-                                    GetAutoVBA.Adoc.EndUndoMark()
-                                    Exit Sub
+                                    Exit For
                                 End If
                             End If
                         End If
@@ -518,7 +509,8 @@ Try
 
         Next
 
-        ' Deleted so the named set can be created again on the next run.
+        ' Reached also when a failure leaves the loop with cancel1 set. Deleted so the named set
+        ' can be created again on the next run.
         ss.Delete()
 
         '' Zusinポリラインの場合
