@@ -2041,7 +2041,7 @@ CatchErr:
         Dim WcsCenter(2) As Double
         ' The marker radius is half of MCD times Scale. For 2 and 100 it is 100. Non-numeric text
         ' counts as 0.
-        Dim rad As Double = (Val(Form_main.McdSelector.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
+        Dim rad As Double = (Val(Form_main.Cmb_MCD.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
 
         If Form_main.Chk_Ext_Zuketu.CheckState = CheckState.Unchecked Then
             Del = vbTab
@@ -2152,7 +2152,7 @@ CatchErr:
         Dim Del As String
         Dim ZukeiText As String
         Dim WcsCenter(2) As Double
-        Dim rad As Double = (Val(Form_main.McdSelector.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
+        Dim rad As Double = (Val(Form_main.Cmb_MCD.Text) * Val(Form_main.Cmb_Scale.Text)) / 2
 
         If Form_main.Chk_Ext_Zuketu.CheckState = CheckState.Unchecked Then
             Del = vbTab

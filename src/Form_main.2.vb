@@ -142,7 +142,7 @@ Partial Class Form_main
             .Text = 1
         End With
 
-        With McdSelector
+        With Cmb_MCD
             .Items.Clear()
             .Items.Add("1.0")
             .Items.Add("1.5")
@@ -155,7 +155,7 @@ Partial Class Form_main
             .ImeMode = ImeMode.Off
         End With
         ' The size is given as paper size; Cmb_Scale relates it to drawing units.
-        ToolTip1.SetToolTip(McdSelector, "図面上（紙上）の値で入力してください")
+        ToolTip1.SetToolTip(Cmb_MCD, "図面上（紙上）の値で入力してください")
 
         Fra_Cal.Left = Me.Width - 165
 
@@ -264,10 +264,10 @@ Partial Class Form_main
         '---------------------------------------------------------------------------
         '作図条件チックボックス
         If Chk_Zu_Draw.Checked = True Then
-            McdSelector.Enabled = True
+            Cmb_MCD.Enabled = True
             Cmb_Scale.Enabled = True
         Else
-            McdSelector.Enabled = False
+            Cmb_MCD.Enabled = False
             Cmb_Scale.Enabled = False
         End If
 
@@ -563,7 +563,7 @@ Partial Class Form_main
 
     End Sub
 
-    Sub mnuXYZ_kaijyo_Click(eventSender As Object, eventArgs As EventArgs) Handles FactorialXyzMenuItem.Click
+    Sub mnuXYZ_kaijyo_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuXYZ_kaijyo.Click
         Un_Chk_XYZ_All()
 
     End Sub

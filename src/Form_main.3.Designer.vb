@@ -53,13 +53,13 @@ Partial Class Form_main
         Me.mnuLengh = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuLengh_All = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuLengh_kaijyo = New System.Windows.Forms.ToolStripMenuItem()
-        Me.XyzMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuXYZ = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuXYZ_All = New System.Windows.Forms.ToolStripMenuItem()
-        Me.FactorialXyzMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuXYZ_kaijyo = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAria = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAria_All = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuAria_kaijyo = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuhelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuhelp_help = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuhelp_URL = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSep7 = New System.Windows.Forms.ToolStripSeparator()
@@ -158,7 +158,7 @@ Partial Class Form_main
         Me.全て解除SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Fra_Zu_Option = New System.Windows.Forms.GroupBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.McdSelector = New System.Windows.Forms.ComboBox()
+        Me.Cmb_MCD = New System.Windows.Forms.ComboBox()
         Me.Chk_Zusin_Region = New System.Windows.Forms.CheckBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Cmb_Scale = New System.Windows.Forms.ComboBox()
@@ -213,7 +213,7 @@ Partial Class Form_main
         '
         'MainMenu1
         '
-        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuData, Me.mnuEdit, Me.mnu_Cond, Me.mnu_set, Me.mnuText, Me.mnuLengh, Me.XyzMenu, Me.mnuAria, Me.HelpMenu})
+        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuData, Me.mnuEdit, Me.mnu_Cond, Me.mnu_set, Me.mnuText, Me.mnuLengh, Me.mnuXYZ, Me.mnuAria, Me.mnuhelp})
         Me.MainMenu1.Location = New System.Drawing.Point(0, 0)
         Me.MainMenu1.Name = "MainMenu1"
         Me.MainMenu1.Size = New System.Drawing.Size(953, 24)
@@ -478,13 +478,13 @@ Partial Class Form_main
         Me.mnuLengh_kaijyo.Size = New System.Drawing.Size(135, 22)
         Me.mnuLengh_kaijyo.Text = "全て解除(&S)"
         '
-        'XyzMenu
+        'mnuXYZ
         '
-        Me.XyzMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuXYZ_All, Me.FactorialXyzMenuItem})
-        Me.XyzMenu.Name = "XyzMenu"
-        Me.XyzMenu.Size = New System.Drawing.Size(82, 20)
-        Me.XyzMenu.Text = "座標抽出(&X)"
-        Me.XyzMenu.Visible = False
+        Me.mnuXYZ.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuXYZ_All, Me.mnuXYZ_kaijyo})
+        Me.mnuXYZ.Name = "mnuXYZ"
+        Me.mnuXYZ.Size = New System.Drawing.Size(82, 20)
+        Me.mnuXYZ.Text = "座標抽出(&X)"
+        Me.mnuXYZ.Visible = False
         '
         'mnuXYZ_All
         '
@@ -492,11 +492,11 @@ Partial Class Form_main
         Me.mnuXYZ_All.Size = New System.Drawing.Size(135, 22)
         Me.mnuXYZ_All.Text = "全て選択(&A)"
         '
-        'FactorialXyzMenuItem
+        'mnuXYZ_kaijyo
         '
-        Me.FactorialXyzMenuItem.Name = "FactorialXyzMenuItem"
-        Me.FactorialXyzMenuItem.Size = New System.Drawing.Size(135, 22)
-        Me.FactorialXyzMenuItem.Text = "全て解除(&S)"
+        Me.mnuXYZ_kaijyo.Name = "mnuXYZ_kaijyo"
+        Me.mnuXYZ_kaijyo.Size = New System.Drawing.Size(135, 22)
+        Me.mnuXYZ_kaijyo.Text = "全て解除(&S)"
         '
         'mnuAria
         '
@@ -518,12 +518,12 @@ Partial Class Form_main
         Me.mnuAria_kaijyo.Size = New System.Drawing.Size(135, 22)
         Me.mnuAria_kaijyo.Text = "全て解除(&S)"
         '
-        'HelpMenu
+        'mnuhelp
         '
-        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuhelp_help, Me.mnuhelp_URL, Me.mnuSep7, Me.mnuhelp_About})
-        Me.HelpMenu.Name = "HelpMenu"
-        Me.HelpMenu.Size = New System.Drawing.Size(65, 20)
-        Me.HelpMenu.Text = "ヘルプ(&H)"
+        Me.mnuhelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuhelp_help, Me.mnuhelp_URL, Me.mnuSep7, Me.mnuhelp_About})
+        Me.mnuhelp.Name = "mnuhelp"
+        Me.mnuhelp.Size = New System.Drawing.Size(65, 20)
+        Me.mnuhelp.Text = "ヘルプ(&H)"
         '
         'mnuhelp_help
         '
@@ -1622,7 +1622,7 @@ Partial Class Form_main
         'Fra_Zu_Option
         '
         Me.Fra_Zu_Option.Controls.Add(Me.Label2)
-        Me.Fra_Zu_Option.Controls.Add(Me.McdSelector)
+        Me.Fra_Zu_Option.Controls.Add(Me.Cmb_MCD)
         Me.Fra_Zu_Option.Controls.Add(Me.Chk_Zusin_Region)
         Me.Fra_Zu_Option.Controls.Add(Me.Label1)
         Me.Fra_Zu_Option.Controls.Add(Me.Cmb_Scale)
@@ -1642,13 +1642,13 @@ Partial Class Form_main
         Me.Label2.TabIndex = 71
         Me.Label2.Text = "図心直径："
         '
-        'McdSelector
+        'Cmb_MCD
         '
-        Me.McdSelector.FormattingEnabled = True
-        Me.McdSelector.Location = New System.Drawing.Point(223, 11)
-        Me.McdSelector.Name = "McdSelector"
-        Me.McdSelector.Size = New System.Drawing.Size(76, 20)
-        Me.McdSelector.TabIndex = 70
+        Me.Cmb_MCD.FormattingEnabled = True
+        Me.Cmb_MCD.Location = New System.Drawing.Point(223, 11)
+        Me.Cmb_MCD.Name = "Cmb_MCD"
+        Me.Cmb_MCD.Size = New System.Drawing.Size(76, 20)
+        Me.Cmb_MCD.TabIndex = 70
         '
         'Chk_Zusin_Region
         '

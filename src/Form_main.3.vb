@@ -621,10 +621,10 @@ line9:
             Chk_Ext_ZuUcs.Enabled = True
             ' The symbol and scale lists are enabled only when drawing the centroid is checked.
             If Chk_Zu_Draw.Checked Then
-                McdSelector.Enabled = True
+                Cmb_MCD.Enabled = True
                 Cmb_Scale.Enabled = True
             Else
-                McdSelector.Enabled = False
+                Cmb_MCD.Enabled = False
                 Cmb_Scale.Enabled = False
             End If
 

@@ -646,7 +646,7 @@ Err_:
             e.Handled = True
         End If
     End Sub
-    Private Sub Cmb_MCD_KeyPress(sender As Object, e As KeyPressEventArgs) Handles McdSelector.KeyPress
+    Private Sub Cmb_MCD_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cmb_MCD.KeyPress
         If (e.KeyChar < "0"c Or "9"c < e.KeyChar) And e.KeyChar <> vbBack And e.KeyChar <> "." And e.KeyChar <> "-" Then
             e.Handled = True
         End If

@@ -21,10 +21,10 @@ Partial Friend Class Form_main
 
     Private Sub Chk_Zu_Draw_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_Zu_Draw.CheckedChanged
         If sender.Checked = True Then
-            McdSelector.Enabled = True
+            Cmb_MCD.Enabled = True
             Cmb_Scale.Enabled = True
         Else
-            McdSelector.Enabled = False
+            Cmb_MCD.Enabled = False
             Cmb_Scale.Enabled = False
         End If
     End Sub

@@ -47,9 +47,9 @@ Partial Class Form_main
     Friend WithEvents mnuLengh_kaijyo As System.Windows.Forms.ToolStripMenuItem
 
     Friend WithEvents mnuCond_XYZ As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents XyzMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuXYZ As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuXYZ_All As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FactorialXyzMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuXYZ_kaijyo As System.Windows.Forms.ToolStripMenuItem
 
 
     Friend WithEvents mnuCond_Aria As System.Windows.Forms.ToolStripMenuItem
@@ -57,7 +57,7 @@ Partial Class Form_main
     Friend WithEvents mnuAria_All As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuAria_kaijyo As System.Windows.Forms.ToolStripMenuItem
 
-    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuhelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuhelp_About As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuhelp_help As System.Windows.Forms.ToolStripMenuItem
 
@@ -153,7 +153,7 @@ Partial Class Form_main
     Friend WithEvents Fra_Zu_Option As GroupBox
     Friend WithEvents Chk_Zu_Draw As CheckBox
     Friend WithEvents Label2 As Label
-    Friend WithEvents McdSelector As ComboBox
+    Friend WithEvents Cmb_MCD As ComboBox
     Friend WithEvents Label1 As Label
     Friend WithEvents Cmb_Scale As ComboBox
     Friend WithEvents Chk_Ext_Zuketu As CheckBox

@@ -159,7 +159,7 @@ Public Class ExtractionTests
                    Cad.Open()
                    Dim before = Cad.Dwg.Entities.Count
                    Cad.Choose(f.Opt_Ext_Zu, f.Chk_Zusin_Region, f.Chk_Zusin_Poly, f.Chk_Zu_Draw)
-                   f.McdSelector.Text = "2.0"
+                   f.Cmb_MCD.Text = "2.0"
                    f.Cmb_Scale.Text = "10"
                    Cad.Extract("10A", "117", "10B")
                    Assert.Equal({"8.3333,8.3333,0.0000", "5.0000,7.0082,0.0000"}, Cad.Rows().Take(2))

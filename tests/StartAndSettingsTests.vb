@@ -21,7 +21,7 @@ Public Class StartAndSettingsTests
                    For t = 100 To 1000 Step 100
                        Assert.Contains(t.ToString(), Extract_VBA.Form_Ti_List)
                    Next
-                   Assert.Equal("2.0", f.McdSelector.Text)
+                   Assert.Equal("2.0", f.Cmb_MCD.Text)
                    Assert.Equal("0.001", f.Cmb_Kake.Text)
                End Sub)
     End Sub
