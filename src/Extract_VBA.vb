@@ -361,7 +361,7 @@ CatchErr:
     End Sub
 
     Sub Ext_ENTI_TABLE()
-        Dim i As Long, j As Long, k As Long, l As Long, m As Long, Gyo As Long
+        Dim i As Long, j As Long, k As Long, l As Long, m As Long, ColCount As Long
         Dim Tmp As String
         Dim Text_ As String
         Err8 = 0
@@ -378,10 +378,10 @@ CatchErr:
                     ' the list. It stops at the first later code-0 pair.
                     m = CLng(Math.Round((Lst_ENTITIE.Count - l) / 2, 0, MidpointRounding.AwayFromZero))
                     For j = 1 To m
-                        ' Gyo takes the value of the pair directly after the first 91 pair.
+                        ' The first 91 pair holds the row count; the pair after it (92) holds
+                        ' the column count.
                         If Trim(Lst_ENTITIE(l + (j * 2))) = "91" Then
-                            Dim Clm As Long = Trim(Lst_ENTITIE(l + (j * 2) + 1))
-                            Gyo = Trim(Lst_ENTITIE(l + (j * 2) + 3))
+                            ColCount = Trim(Lst_ENTITIE(l + (j * 2) + 3))
                             Exit For
 
                         End If
@@ -391,10 +391,10 @@ CatchErr:
                             k = k + 1
                             Text_ = Trim(Lst_ENTITIE(l + (j * 2) + 1)) & vbTab
                             Tmp = Tmp & Text_
-                            ' Cells are grouped Gyo per output line. With Gyo 3, six cell values
-                            ' give two lines of three. A Gyo of 0 makes the Mod raise, and error 8
-                            ' is shown.
-                            If k Mod Gyo = 0 Then
+                            ' Cells are grouped ColCount per output line. With ColCount 3, six
+                            ' cell values give two lines of three. A ColCount of 0 makes the Mod
+                            ' raise, and error 8 is shown.
+                            If k Mod ColCount = 0 Then
                                 Lst_DataList.Add(Tmp)
                                 Tmp = ""
                             End If
@@ -1599,7 +1599,7 @@ CatchErr:
         Dim cells() As String
         Dim CUP As Integer, CRIGHT As Integer
         Dim Clm_NewText As Long
-        Dim Row_Back As Integer
+        Dim Clm_Back As Integer
         Dim m As Integer
         Err40 = 0
         On Error GoTo CatchErr
@@ -1635,13 +1635,13 @@ CatchErr:
                 Next
             Else
                 Clm_NewText = Clm_NewText
-                Row_Back = dgv1.ColumnCount
+                Clm_Back = dgv1.ColumnCount
                 dgv1.ColumnCount = Clm_NewText + 1
                 For m = 0 To UBound(cells)
                     dgv1(CRIGHT + m, CUP + l).Value = cells(m)
                     ' Only the newly added columns get the ColWid width and the alignment
                     ' settings. Existing columns keep theirs.
-                    If (CRIGHT + m) > Row_Back - 1 Then
+                    If (CRIGHT + m) > Clm_Back - 1 Then
                         dgv1.Columns(CRIGHT + m).Width = CInt(ColWid)
                         dgv1.Columns(CRIGHT + m).HeaderCell.Style.Alignment =
                             DataGridViewContentAlignment.MiddleCenter
@@ -2201,27 +2201,24 @@ CatchErr:
     End Function
 
     ''' <summary>
-    ''' Writes one tab-joined line per table row. In the loops, Clm walks rows and Rw walks columns,
-    ''' matching GetText(row, column).
+    ''' Writes one tab-joined line per table row.
     ''' </summary>
     Sub Get_Table_Text(ByVal TableObj As Object)
         Dim NewText0 As String
         Dim NewText As String
-        Dim ColCount As Integer
-        Dim Clm As Integer, Rw As Integer
+        Dim RowCount As Integer, ColCount As Integer
+        Dim Rw As Integer, Clm As Integer
 
-        Rw = TableObj.Rows
+        RowCount = TableObj.Rows
         ColCount = TableObj.Columns
 
-        ' The For limit is read once, so reusing Rw as the inner counter does not change the row
-        ' count.
-        For Clm = 0 To Rw - 1 Step +1
+        For Rw = 0 To RowCount - 1 Step +1
             NewText0 = ""
-            For Rw = 0 To ColCount - 1 Step +1
-                NewText = TableObj.GetText(Clm, Rw)
+            For Clm = 0 To ColCount - 1 Step +1
+                NewText = TableObj.GetText(Rw, Clm)
                 ' Every cell after the first adds a tab, even when the cells before it are empty,
                 ' so each value keeps its column.
-                NewText0 = If(Rw = 0, NewText, NewText0 & vbTab & NewText)
+                NewText0 = If(Clm = 0, NewText, NewText0 & vbTab & NewText)
             Next
             Lst_Table.Add(NewText0)
             Lst_DataList.Add(NewText0)

@@ -249,16 +249,15 @@ line9:
         Dim Pubuffer1 As String
 
         Pubuffer1 = Clipboard.GetDataObject().GetData(DataFormats.UnicodeText) '貼付け準備
-        Dim row_Enable, col_Enable, col_ok, row_ok As Integer
+        Dim row_Enable, col_Enable, row_ok, col_ok As Integer
         ''貼り付け先の取得
         With Grid
             row_Enable = .RowCount
             col_Enable = .ColumnCount
-            ' col_ok takes the current row index and row_ok the current column index, and the
-            ' indexer below is Grid(column, row), so Grid(row_ok + ii, col_ok + i) walks right
+            ' The indexer below is Grid(column, row), so Grid(col_ok + ii, row_ok + i) walks right
             ' across columns and down across rows from the current cell.
-            col_ok = .CurrentCell.RowIndex
-            row_ok = .CurrentCell.ColumnIndex
+            row_ok = .CurrentCell.RowIndex
+            col_ok = .CurrentCell.ColumnIndex
         End With
 
         ' A trailing line break leaves an empty last element, which is counted in Pb_row and
@@ -270,8 +269,8 @@ line9:
 
         ' Rows are added so the paste fits below the current cell: current row 3, four pasted
         ' lines and five rows make RowCount 7.
-        If row_Enable < col_ok + Pb_row Then
-            Grid.RowCount = col_ok + Pb_row
+        If row_Enable < row_ok + Pb_row Then
+            Grid.RowCount = row_ok + Pb_row
         End If
 
         Dim i, ii As Integer
@@ -281,12 +280,12 @@ line9:
             Pb_col = iCols.Length
             ' Unlike GridPast2, a row wider than the grid stops the paste here, and rows already
             ' written stay in the grid.
-            If col_Enable < row_ok + Pb_col Then
+            If col_Enable < col_ok + Pb_col Then
                 MsgBox("列数が少なすぎます。")
                 Exit Sub
             End If
             For ii = 0 To UBound(iCols)
-                If TypeOf (Grid(row_ok + ii, col_ok + i)) Is DataGridViewCheckBoxCell Then
+                If TypeOf (Grid(col_ok + ii, row_ok + i)) Is DataGridViewCheckBoxCell Then
                     ' Only these four exact spellings go into a check box cell, and the first
                     ' other value ends the paste with earlier cells already filled.
                     If Not (iCols(ii) = "FALSE" Or iCols(ii) = "TRUE" Or iCols(ii) = "False" Or iCols(ii) = "True") Then
@@ -295,7 +294,7 @@ line9:
                         Exit Sub
                     End If
                 End If
-                Grid(row_ok + ii, col_ok + i).Value = iCols(ii)
+                Grid(col_ok + ii, row_ok + i).Value = iCols(ii)
             Next
 
         Next
@@ -306,13 +305,13 @@ line9:
         Dim Pubuffer1 As String
 
         Pubuffer1 = Clipboard.GetDataObject().GetData(DataFormats.UnicodeText) '貼付け準備
-        Dim row_Enable, col_Enable, col_ok, row_ok As Integer
+        Dim row_Enable, col_Enable, row_ok, col_ok As Integer
         ''貼り付け先の取得
         With Grid
             row_Enable = .RowCount
             col_Enable = .ColumnCount
-            col_ok = .CurrentCell.RowIndex
-            row_ok = .CurrentCell.ColumnIndex
+            row_ok = .CurrentCell.RowIndex
+            col_ok = .CurrentCell.ColumnIndex
         End With
 
         Dim iRows() As String = Split(Pubuffer1, vbNewLine)
@@ -320,8 +319,8 @@ line9:
         Dim Pb_row, Pb_col As Integer '貼り付け側行と列
         Pb_row = iRows.Length
 
-        If row_Enable < col_ok + Pb_row Then
-            Grid.RowCount = col_ok + Pb_row
+        If row_Enable < row_ok + Pb_row Then
+            Grid.RowCount = row_ok + Pb_row
         End If
 
         Dim i, ii As Integer
@@ -329,12 +328,12 @@ line9:
             iCols = Split(iRows(i), vbTab)
 
             Pb_col = iCols.Length
-            If col_Enable < row_ok + Pb_col Then
-                Grid.ColumnCount = row_ok + Pb_col
+            If col_Enable < col_ok + Pb_col Then
+                Grid.ColumnCount = col_ok + Pb_col
             End If
 
             For ii = 0 To UBound(iCols)
-                If TypeOf Grid(row_ok + ii, col_ok + i) Is DataGridViewCheckBoxCell Then
+                If TypeOf Grid(col_ok + ii, row_ok + i) Is DataGridViewCheckBoxCell Then
                     If Not (iCols(ii) = "FALSE" Or iCols(ii) = "TRUE" Or iCols(ii) = "False" Or iCols(ii) = "True") Then
                         MsgBox("チェックボックスに基準外の値を貼り付けようとしています。")
 
@@ -342,7 +341,7 @@ line9:
                     End If
                 End If
 
-                Grid(row_ok + ii, col_ok + i).Value = iCols(ii)
+                Grid(col_ok + ii, row_ok + i).Value = iCols(ii)
             Next
 
         Next
@@ -352,13 +351,13 @@ line9:
         Dim Pubuffer1 As String
 
         Pubuffer1 = Clipboard.GetDataObject().GetData(DataFormats.UnicodeText) '貼付け準備
-        Dim row_Enable, col_Enable, col_ok, row_ok As Integer
+        Dim row_Enable, col_Enable, row_ok, col_ok As Integer
         ''貼り付け先の取得
         With Grid
             row_Enable = .RowCount
             col_Enable = .ColumnCount
-            col_ok = .CurrentCell.RowIndex
-            row_ok = .CurrentCell.ColumnIndex
+            row_ok = .CurrentCell.RowIndex
+            col_ok = .CurrentCell.ColumnIndex
         End With
 
         Dim iRows() As String = Split(Pubuffer1, vbNewLine)
@@ -367,8 +366,8 @@ line9:
         Dim Pb_row, Pb_col, PB_Col2 As Integer '貼り付け側行と列
         Pb_row = iRows.Length
 
-        If row_Enable < col_ok + Pb_row Then
-            Grid.RowCount = col_ok + Pb_row
+        If row_Enable < row_ok + Pb_row Then
+            Grid.RowCount = row_ok + Pb_row
         End If
 
         Dim i, ii, iiii As Integer
@@ -389,15 +388,15 @@ line9:
                 ' writing: tab cells "1,2,3" and "4" need four columns from the current one.
                 PB_Col2 = PB_Col2 + Pb_col_Each
 
-                If col_Enable < row_ok + PB_Col2 Then
-                    Grid.ColumnCount = row_ok + PB_Col2
+                If col_Enable < col_ok + PB_Col2 Then
+                    Grid.ColumnCount = col_ok + PB_Col2
                     col_Enable = Grid.ColumnCount
                 End If
                 For iiii = 0 To UBound(jCols)
                     ' Pb_col counts cells written in this row and gives the target column,
                     ' independent of the tab and comma indexes.
                     jCols(iiii) = Trim(jCols(iiii))
-                    If TypeOf Grid(row_ok + Pb_col, col_ok + i) Is DataGridViewCheckBoxCell Then
+                    If TypeOf Grid(col_ok + Pb_col, row_ok + i) Is DataGridViewCheckBoxCell Then
                         If Not (jCols(iiii) = "FALSE" Or jCols(iiii) = "TRUE" Or jCols(iiii) = "False" Or jCols(iiii) = "True") Then
                             MsgBox("チェックボックスに基準外の値を貼り付けようとしています。")
 
@@ -405,7 +404,7 @@ line9:
                         End If
                     End If
 
-                    Grid(row_ok + Pb_col, col_ok + i).Value = Trim(jCols(iiii))
+                    Grid(col_ok + Pb_col, row_ok + i).Value = Trim(jCols(iiii))
                     Pb_col = Pb_col + 1
                 Next iiii
             Next ii

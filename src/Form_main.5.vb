@@ -197,8 +197,8 @@ Err_:
             MsgBox("列幅をその値にすることは出来ません。「0.5」以上にしてください。", vbQuestion, "列幅設定確認")
             Exit Sub
         End If
-        Dim Min As Single
-        Min = Val(buf)
+        Dim NewWidth As Single
+        NewWidth = Val(buf)
 
         Call SelCel(Grid)
 
@@ -207,7 +207,7 @@ Err_:
                 ' Width is an integer, so the Single value is rounded on assignment. Only the
                 ' columns of the block are changed; the width is held between the column's
                 ' MinimumWidth and 65536, the range a column takes.
-                .Columns(i).Width = Math.Min(Math.Max(Min, .Columns(i).MinimumWidth), 65536)
+                .Columns(i).Width = Math.Min(Math.Max(NewWidth, .Columns(i).MinimumWidth), 65536)
             Next i
         End With
     End Sub

@@ -52,15 +52,15 @@ Try
         ErrNo = 0
         Dim i As Integer
 
-        Dim Form1 As Integer
-        Dim Form1_s As String
+        Dim Seido As Integer
+        Dim FSeido As String
 
         ' Implicit String-to-Integer conversion. Text that is not a number throws and reaches the
         ' Catch. Math.Round accepts only 0 to 15 digits and throws outside that range.
-        Form1 = Cbo_Ext_seido.Text
+        Seido = Cbo_Ext_seido.Text
         ' The format string passed to Format, so the printed digits follow the same precision as
         ' the rounding.
-        Form1_s = MaruFormat(Form1)
+        FSeido = MaruFormat(Seido)
 
 
         Dim WcsM = MyGetWcsMatrix()
@@ -112,15 +112,15 @@ Try
                         ' AwayFromZero rounds halves up in magnitude, unlike the default banker's
                         ' rounding. With 0 digits, 2.5 becomes 3 (not 2). With 2 digits, 0.125
                         ' becomes 0.13.
-                        Aria_L = Math.Round(Obj.length, Form1, MidpointRounding.AwayFromZero)
-                        Aria_L_st = Format(Aria_L, Form1_s)
+                        Aria_L = Math.Round(Obj.length, Seido, MidpointRounding.AwayFromZero)
+                        Aria_L_st = Format(Aria_L, FSeido)
                         Lst_Line.Add(Aria_L_st)
                         ' Every value also goes into Lst_DataList, which therefore keeps selection
                         ' order across all object types.
                         Lst_DataList.Add(Aria_L_st)
                     Else
                         If Opt_Ext_XYZ.Checked = True And Chk_XYZ_Line.CheckState = CheckState.Checked Then
-                            Call Ext_XYZ_Line_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                            Call Ext_XYZ_Line_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                         End If
                     End If
 
@@ -134,12 +134,12 @@ Try
                             Dim Aria_L As Double
                             Dim Aria_L_st As String
 
-                            Aria_L = Math.Round(Obj.length, Form1, MidpointRounding.AwayFromZero)
-                            Aria_L_st = Format(Aria_L, Form1_s)
+                            Aria_L = Math.Round(Obj.length, Seido, MidpointRounding.AwayFromZero)
+                            Aria_L_st = Format(Aria_L, FSeido)
                             Lst_LwPoly.Add(Aria_L_st)
                             Lst_DataList.Add(Aria_L_st)
                         Else
-                            Call Ext_measu_Poly_Kukan_VBA(Obj, Form1, Form1_s)
+                            Call Ext_measu_Poly_Kukan_VBA(Obj, Seido, FSeido)
 
                             ' A non-zero Err10 from the segment routine cancels the run and leaves
                             ' the loop for the cleanup below it.
@@ -153,15 +153,15 @@ Try
                             '' ┌─────┐
                             '' │      座標データ　　抽出　　　　　       │
                             '' └─────┘
-                            Call Ext_XYZ_Poly_VBA(Obj, Form1, Form1_s, F_Matrix_jaid, WcsM, F_Tagori)
+                            Call Ext_XYZ_Poly_VBA(Obj, Seido, FSeido, F_Matrix_jaid, WcsM, F_Tagori)
                         Else
                             If Opt_Ext_Aria.Checked = True And Fra_AREA_Poly.CheckState = CheckState.Checked Then
                                 Dim Aria_L As Double
                                 Dim Aria_L_st As String
 
                                 '面積の場合
-                                Aria_L = Math.Round(Obj.Area, Form1, MidpointRounding.AwayFromZero)
-                                Aria_L_st = Format(Aria_L, Form1_s)
+                                Aria_L = Math.Round(Obj.Area, Seido, MidpointRounding.AwayFromZero)
+                                Aria_L_st = Format(Aria_L, FSeido)
                                 Lst_LwPoly.Add(Aria_L_st)
                                 Lst_DataList.Add(Aria_L_st)
                             Else
@@ -173,7 +173,7 @@ Try
                                     ' in the Catch block asks the user to change this wait time if
                                     ' a step is interrupted.
                                     Thread.Sleep(SleepMilliseconds)
-                                    If Get_Polyline_Centroid(ObjCopy, ss2020, Lst_Centroid, Form1, Form1_s, F_Matrix_jaid) = False Then
+                                    If Get_Polyline_Centroid(ObjCopy, ss2020, Lst_Centroid, Seido, FSeido, F_Matrix_jaid) = False Then
                                         cancel1 = 1
                                         ' Thrown only to reach the Catch, which undoes the copies
                                         ' made so far and deletes both selection sets.
@@ -193,8 +193,8 @@ Try
                         Dim Aria_L As Double
                         Dim Aria_L_st As String
 
-                        Aria_L = Math.Round(Obj.length, Form1, MidpointRounding.AwayFromZero)
-                        Aria_L_st = Format(Aria_L, Form1_s)
+                        Aria_L = Math.Round(Obj.length, Seido, MidpointRounding.AwayFromZero)
+                        Aria_L_st = Format(Aria_L, FSeido)
                         Lst_Poly3D.Add(Aria_L_st)
                         Lst_DataList.Add(Aria_L_st)
                     Else
@@ -202,7 +202,7 @@ Try
                             '' ┌─────┐
                             '' │     座標データ　　抽出　　　　　　      │
                             '' └─────┘
-                            Call Ext_XYZ_3DPoly_VBA(Obj, Form1, Form1_s, F_Matrix_jaid, F_Tagori)
+                            Call Ext_XYZ_3DPoly_VBA(Obj, Seido, FSeido, F_Matrix_jaid, F_Tagori)
                         End If
                     End If
 
@@ -211,7 +211,7 @@ Try
                         '' ┌─────┐
                         '' │      座標データ　　抽出　　　　　       │
                         '' └─────┘
-                        Call Ext_XYZ_POINT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                        Call Ext_XYZ_POINT_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                     End If
 
                 Case "AcDbText"
@@ -232,9 +232,9 @@ Try
                     Else
                         If Opt_Ext_XYZ.Checked = True And Chk_XYZ_Text.CheckState = CheckState.Checked Then
                             If Chk_mixtext.CheckState = CheckState.Checked Then
-                                Call Ext_XYZ_MIXTEXT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid, "T")
+                                Call Ext_XYZ_MIXTEXT_VBA(Obj, Seido, FSeido, F_Matrix_jaid, "T")
                             Else
-                                Call Ext_XYZ_TEXT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                                Call Ext_XYZ_TEXT_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                             End If
                         End If
                     End If
@@ -253,9 +253,9 @@ Try
                     Else
                         If Opt_Ext_XYZ.Checked = True And Chk_XYZ_Mtext.CheckState = CheckState.Checked Then
                             If Chk_mixtext.CheckState = CheckState.Checked Then
-                                Call Ext_XYZ_MIXTEXT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid, "M")
+                                Call Ext_XYZ_MIXTEXT_VBA(Obj, Seido, FSeido, F_Matrix_jaid, "M")
                             Else
-                                Call Ext_XYZ_MTEXT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                                Call Ext_XYZ_MTEXT_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                             End If
                         End If
                     End If
@@ -347,7 +347,7 @@ Try
                         End If
                     Else
                         If Opt_Ext_XYZ.Checked = True And Chk_XYZ_Block.CheckState = CheckState.Checked Then
-                            Call Ext_XYZ_INSERT_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                            Call Ext_XYZ_INSERT_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                         End If
                     End If
 
@@ -361,8 +361,8 @@ Try
 
                         ' A circle's length is its circumference, kept in the same list as its
                         ' area.
-                        Aria_L = Math.Round(Obj.Circumference, Form1, MidpointRounding.AwayFromZero)
-                        Aria_L_st = Format(Aria_L, Form1_s)
+                        Aria_L = Math.Round(Obj.Circumference, Seido, MidpointRounding.AwayFromZero)
+                        Aria_L_st = Format(Aria_L, FSeido)
                         Lst_Circle.Add(Aria_L_st)
                         Lst_DataList.Add(Aria_L_st)
                     Else
@@ -370,7 +370,7 @@ Try
                             '' ┌─────┐
                             '' │      座標データ　　抽出　　　　　       │
                             '' └─────┘
-                            Call Ext_XYZ_CIRCLE_VBA(Obj, Form1, Form1_s, F_Matrix_jaid)
+                            Call Ext_XYZ_CIRCLE_VBA(Obj, Seido, FSeido, F_Matrix_jaid)
                         Else
                             If Opt_Ext_Aria.Checked = True And Fra_AREA_circle.CheckState = CheckState.Checked Then
 
@@ -381,8 +381,8 @@ Try
                                 Dim Aria_L_st As String
 
                                 '面積の場合
-                                Aria_L = Math.Round(Obj.Area, Form1, MidpointRounding.AwayFromZero)
-                                Aria_L_st = Format(Aria_L, Form1_s)
+                                Aria_L = Math.Round(Obj.Area, Seido, MidpointRounding.AwayFromZero)
+                                Aria_L_st = Format(Aria_L, FSeido)
                                 Lst_Circle.Add(Aria_L_st)
                                 Lst_DataList.Add(Aria_L_st)
                             End If
@@ -394,8 +394,8 @@ Try
                         Dim Aria_L As Double
                         Dim Aria_L_st As String
 
-                        Aria_L = Math.Round(Obj.ArcLength, Form1, MidpointRounding.AwayFromZero)
-                        Aria_L_st = Format(Aria_L, Form1_s)
+                        Aria_L = Math.Round(Obj.ArcLength, Seido, MidpointRounding.AwayFromZero)
+                        Aria_L_st = Format(Aria_L, FSeido)
                         Lst_Arc.Add(Aria_L_st)
                         Lst_DataList.Add(Aria_L_st)
                     End If
@@ -409,8 +409,8 @@ Try
 
                         ' A False return aborts the whole extraction with error 100_2.
                         If Get_Spline_Ellipse_Length(Obj, Aria_L) = True Then
-                            Aria_L = Math.Round(Aria_L, Form1, MidpointRounding.AwayFromZero)
-                            Aria_L_st = Format(Aria_L, Form1_s)
+                            Aria_L = Math.Round(Aria_L, Seido, MidpointRounding.AwayFromZero)
+                            Aria_L_st = Format(Aria_L, FSeido)
                             Lst_Ellipse.Add(Aria_L_st)
                             Lst_DataList.Add(Aria_L_st)
                         Else
@@ -426,8 +426,8 @@ Try
                             Dim Aria_L_st As String
 
                             '面積の場合
-                            Aria_L = Math.Round(Obj.Area, Form1, MidpointRounding.AwayFromZero)
-                            Aria_L_st = Format(Aria_L, Form1_s)
+                            Aria_L = Math.Round(Obj.Area, Seido, MidpointRounding.AwayFromZero)
+                            Aria_L_st = Format(Aria_L, FSeido)
                             Lst_Ellipse.Add(Aria_L_st)
                             Lst_DataList.Add(Aria_L_st)
                         End If
@@ -441,8 +441,8 @@ Try
 
                         ' Same routine as for ellipses; a False return aborts with error 100_3.
                         If Get_Spline_Ellipse_Length(Obj, Aria_L) = True Then
-                            Aria_L = Math.Round(Aria_L, Form1, MidpointRounding.AwayFromZero)
-                            Aria_L_st = Format(Aria_L, Form1_s)
+                            Aria_L = Math.Round(Aria_L, Seido, MidpointRounding.AwayFromZero)
+                            Aria_L_st = Format(Aria_L, FSeido)
                             Lst_Spline.Add(Aria_L_st)
                             Lst_DataList.Add(Aria_L_st)
                         Else
@@ -461,8 +461,8 @@ Try
                         Dim Aria_L_st As String
 
                         ' A region's length is its perimeter.
-                        Aria_L = Math.Round(Obj.Perimeter, Form1, MidpointRounding.AwayFromZero)
-                        Aria_L_st = Format(Aria_L, Form1_s)
+                        Aria_L = Math.Round(Obj.Perimeter, Seido, MidpointRounding.AwayFromZero)
+                        Aria_L_st = Format(Aria_L, FSeido)
                         Lst_Region.Add(Aria_L_st)
                         Lst_DataList.Add(Aria_L_st)
                     Else
@@ -471,14 +471,14 @@ Try
                             Dim Aria_L_st As String
 
                             '面積の場合
-                            Aria_L = Math.Round(Obj.Area, Form1, MidpointRounding.AwayFromZero)
-                            Aria_L_st = Format(Aria_L, Form1_s)
+                            Aria_L = Math.Round(Obj.Area, Seido, MidpointRounding.AwayFromZero)
+                            Aria_L_st = Format(Aria_L, FSeido)
                             Lst_Region.Add(Aria_L_st)
                             Lst_DataList.Add(Aria_L_st)
                         Else
                             If Opt_Ext_Zu.Checked = True And Chk_Zusin_Region.CheckState = CheckState.Checked Then
                                 ' Success continues the loop; False aborts with error 100_4.
-                                If Get_Region_Centroid(Obj, Lst_Centroid, Form1, Form1_s, F_Matrix_jaid) <> False Then
+                                If Get_Region_Centroid(Obj, Lst_Centroid, Seido, FSeido, F_Matrix_jaid) <> False Then
                                 Else
                                     ' ｴﾗｰの場合
                                     ErrNo = MsgBox("予期せぬエラーが発生しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_4」", MsgBoxStyle.Question, "エラーが発生しました")
