@@ -165,7 +165,6 @@ CatchErr:
     Sub Ext_ENTI_Text()
         Dim i As Long, j As Long, k As Long
         Dim NewText As String
-        Dim tmp As String
 
         Err3 = 0
         On Error GoTo CatchErr
@@ -179,8 +178,7 @@ CatchErr:
                     ' in it is added as its own line.
                     For j = 0 To 15 Step +1
                         If Trim(Lst_ENTITIE(k + (j * 2))) = "1" Then
-                            tmp = Trim(Lst_ENTITIE(k + (j * 2) + 1))
-                            NewText = tmp
+                            NewText = Trim(Lst_ENTITIE(k + (j * 2) + 1))
                             Lst_DataList.Add(NewText)
                         End If
                     Next
@@ -196,7 +194,6 @@ CatchErr:
     Sub Ext_ENTI_MText()
         Dim i As Long, j As Long, k As Long
         Dim NewText As String
-        Dim tmp As String
 
         Err4 = 0
         On Error GoTo CatchErr
@@ -206,8 +203,7 @@ CatchErr:
                     k = i
                     For j = 0 To 18 Step +1
                         If Trim(Lst_ENTITIE(k + (j * 2))) = "1" Then
-                            tmp = Trim(Lst_ENTITIE(k + (j * 2) + 1))
-                            NewText = tmp
+                            NewText = Trim(Lst_ENTITIE(k + (j * 2) + 1))
                             Lst_DataList.Add(NewText)
                         End If
                     Next
@@ -223,7 +219,6 @@ CatchErr:
     Sub Ext_ENTI_MIXText()
         Dim i As Long, j As Long, k As Long
         Dim NewText As String
-        Dim tmp As String
 
         Err3 = 0
         On Error GoTo CatchErr
@@ -236,8 +231,7 @@ CatchErr:
                     k = i
                     For j = 0 To 18 Step +1
                         If Trim(Lst_ENTITIE(k + (j * 2))) = "1" Then
-                            tmp = Trim(Lst_ENTITIE(k + (j * 2) + 1))
-                            NewText = tmp
+                            NewText = Trim(Lst_ENTITIE(k + (j * 2) + 1))
                             Lst_DataList.Add(NewText)
                         ElseIf (Trim(Lst_ENTITIE(k + (j * 2))) = "0" And j <> 0) Then
                             Exit For
@@ -255,7 +249,6 @@ CatchErr:
     Sub Ext_BLOCK_Text()
         Dim i As Long, j As Long, k As Long
         Dim NewText As String
-        Dim tmp As String
 
         Err5 = 0
         On Error GoTo CatchErr
@@ -265,8 +258,7 @@ CatchErr:
                     k = i
                     For j = 0 To 15 Step +1
                         If Trim(Lst_BLOCK(k + (j * 2))) = "1" Then
-                            tmp = Trim(Lst_BLOCK(k + (j * 2) + 1))
-                            NewText = tmp
+                            NewText = Trim(Lst_BLOCK(k + (j * 2) + 1))
                             Lst_DataList.Add(NewText)
                         End If
                     Next
@@ -282,7 +274,6 @@ CatchErr:
     Sub Ext_BLOCK_MText()
         Dim i As Long, j As Long, k As Long
         Dim NewText As String
-        Dim tmp As String
 
         Err6 = 0
         On Error GoTo CatchErr
@@ -292,8 +283,7 @@ CatchErr:
                     k = i
                     For j = 0 To 18 Step +1
                         If Trim(Lst_BLOCK(k + (j * 2))) = "1" Then
-                            tmp = Trim(Lst_BLOCK(k + (j * 2) + 1))
-                            NewText = tmp
+                            NewText = Trim(Lst_BLOCK(k + (j * 2) + 1))
                             Lst_DataList.Add(NewText)
                         End If
                     Next
@@ -447,8 +437,6 @@ CatchErr:
     End Sub
 
     Sub Ext_XYZ_Line_VBA(ByVal LineObj As Object, ByVal Seido As Object, ByVal FSeido As Object, ByVal UcsBool As Object)
-        Dim StP_X As Double, StP_Y As Double, StP_Z As Double
-        Dim EndP_X As Double, EndP_Y As Double, EndP_Z As Double
         Dim out_StP_X As Double, out_StP_Y As Double, out_StP_Z As Double
         Dim out_EndP_X As Double, out_EndP_Y As Double, out_EndP_Z As Double
         Dim out_StP_X2 As String, out_StP_Y2 As String, out_StP_Z2 As String
@@ -591,7 +579,6 @@ CatchErr:
 
     Sub Ext_XYZ_3DPoly_VBA(ByVal Poly3DObj As Object, ByVal Seido As Object, ByVal FSeido As Object, ByVal UcsBool As Object, ByVal VertBool As Object)
         Dim VertPt(2) As Double
-        Dim VertPt3(2) As Double
         Dim out_Pt_X As Double, out_Pt_Y As Double, out_Pt_Z As Double
         Dim out_Pt_X2 As String, out_Pt_Y2 As String, out_Pt_Z2 As String
         Dim I As Long
@@ -608,8 +595,6 @@ CatchErr:
 
             Err11 = 0
 
-            Dim PtMax As Long
-            PtMax = CLng((UBound(Poly3DObj.Coordinates) - 1) / 3)
             Dim PolyPts() As Double
             PolyPts = Poly3DObj.Coordinates
             ZukeiSum = ""
@@ -1032,13 +1017,11 @@ CatchErr:
     Sub Ext_LIST_Get()
         Dim HistTxt4 As String
         Dim LastNo As Long
-        Dim Num2 As Long
 
         Err18 = 0
         On Error GoTo CatchErr
 
         HistTxt4 = Form_main.Txt_clip.Text
-        Num2 = HistTxt4.Length
         ' Only the text from the last "LUPREC" onward is kept. Without it, a selection-limit
         ' message is shown and Txt_clip is left as it is.
         LastNo = HistTxt4.LastIndexOf("LUPREC")
@@ -1332,7 +1315,7 @@ CatchErr:
 
     Sub Ext_UCS_Poly()
         Dim out_Pt() As String
-        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String, out_Pt4 As String
+        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String
         Dim NewText As String, onemore As String
         Dim Del As String
 
@@ -1382,7 +1365,7 @@ CatchErr:
 
     Sub Ext_UCS_3DPoly()
         Dim out_Pt() As String
-        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String, out_Pt4 As String
+        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String
         Dim NewText As String, onemore As String
         Dim Del As String
 
@@ -1445,8 +1428,7 @@ CatchErr:
     End Sub
 
     Sub Ext_UCS_TEXT()
-        Dim out_Pt() As String
-        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String, out_Pt4 As String
+        Dim out_Pt1 As String, out_Pt2 As String, out_Pt3 As String
         Dim NewText As String
         Dim Del As String
 
@@ -1629,12 +1611,10 @@ CatchErr:
             ' Columns are added when an entry reaches past the last column.
             Clm_NewText = (CRIGHT + UBound(cells))
             If Clm_NewText < dgv1.ColumnCount Then
-                Clm_NewText = dgv1.ColumnCount
                 For m = 0 To UBound(cells)
                     dgv1(CRIGHT + m, CUP + l).Value = cells(m)
                 Next
             Else
-                Clm_NewText = Clm_NewText
                 Clm_Back = dgv1.ColumnCount
                 dgv1.ColumnCount = Clm_NewText + 1
                 For m = 0 To UBound(cells)
@@ -1697,12 +1677,10 @@ CatchErr:
             cells = Split(Lst_DataList(l), vbTab)
             Clm_NewText = (CUP + UBound(cells))
             If Clm_NewText < dgv1.RowCount Then
-                Clm_NewText = dgv1.RowCount
                 For m = 0 To UBound(cells)
                     dgv1(CRIGHT + l, CUP + m).Value = cells(m)
                 Next
             Else
-                Clm_NewText = Clm_NewText
                 dgv1.RowCount = Clm_NewText + 1
                 For m = 0 To UBound(cells)
                     dgv1(CRIGHT + l, CUP + m).Value = cells(m)
@@ -1736,11 +1714,9 @@ CatchErr:
         Dim k As Long, j As Long
         Dim Text1 As String
         Dim Text2 As String
-        Dim Form1 As Form_main
 
         Err42 = 0
         On Error GoTo CatchErr
-        Form1 = Form_main
 
         For k = 0 To Lst_DataList.Count - 1 Step +1
             Text2 = ""
@@ -1832,11 +1808,7 @@ CatchErr:
 
             ' Text2 stays empty when none of the five argument codes matched, so the untouched
             ' Text1 goes on to the replacements below.
-            If Text2 <> "" Then
-                Text2 = Text2
-            Else
-                Text2 = Text1
-            End If
+            If Text2 = "" Then Text2 = Text1
 
             ' \P and \~ become tabs, so a paragraph break or a hard space starts a new grid cell.
             ' They have no ';' terminator, so they must be handled before the general backslash
@@ -1905,11 +1877,7 @@ CatchErr:
             ' Stray ';' left by stacked text or unmatched codes are dropped last, after every code
             ' that needs ';' as a terminator has been handled.
             Text2 = Replace(Text2, ";", "")
-            If Text2 <> "" Then
-                Lst_DataList(k) = Text2
-            Else
-                Lst_DataList(k) = ""
-            End If
+            Lst_DataList(k) = Text2
 
         Next k
         Exit Sub
@@ -2235,9 +2203,7 @@ CatchErr:
 
     Function line_dist(ByVal X1 As Double, ByVal Y1 As Double,
     ByVal X2 As Double, ByVal Y2 As Double) As Double
-        Dim Lengs As Double
-        Lengs = Math.Sqrt((X2 - X1) ^ 2 + (Y2 - Y1) ^ 2)
-        line_dist = Lengs
+        line_dist = Math.Sqrt((X2 - X1) ^ 2 + (Y2 - Y1) ^ 2)
     End Function
 
     ''' <summary>
@@ -2261,11 +2227,6 @@ CatchErr:
         If CLen > Seg_Len * 2 Or Seg_Len < 0 Then
             Ans = 0
         Else    ' 円に内接できる三角形である
-            If Seg_Len = 0 Then
-                Seg_Len = 0
-            Else
-                Seg_Len = Seg_Len
-            End If
             Ans = Seg_Len '半径
         End If
         Arc_CV_R = Ans

@@ -495,7 +495,6 @@ line9:
         With Grid
             Dim VVcurrnt As Integer = Grid.CurrentCell.RowIndex
             Dim VVSele As Integer = Grid.SelectedRows.Count
-            Dim VVSet As Integer
             If VVcurrnt < 0 Then
                 MsgBox("行が正しく選択されていません")
                 Exit Sub

@@ -401,7 +401,6 @@ Err_:
         cn1 = ""
         Call SelCel(Grid)
 
-        cn2 = ""
         With Grid
 
             For i = 0 To Rown - Rowi
@@ -457,7 +456,6 @@ Err_:
         cn1 = ""
         Call SelCel(Grid)
 
-        cn2 = ""
         With Grid
 
             For i = 0 To Rown - Rowi

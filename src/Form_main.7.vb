@@ -84,11 +84,6 @@ Try
 
         Dim Bloc As Object = GetAutoVBA.Adoc.Blocks
 
-
-        If Opt_Ext_Text.Checked = True And Chk_Form_name.CheckState = CheckState.Checked Then
-            Bloc = GetAutoVBA.Adoc.Blocks
-        End If
-
         Dim F_Tagori As Boolean = False
         ' Passed only to the 2D and 3D polyline coordinate routines.
         If Chk_Ext_ketu.Checked = False And Chk_PSort.Checked = True Then
@@ -321,13 +316,9 @@ Try
                         If Chk_Form_atai.CheckState = CheckState.Checked Then
                             Dim BlockAttributes As Object
                             Dim RET_L_st As String
-                            Dim RET_L_st_TEXT As String
-                            Dim RET_L_st_MTEXT As String
 
                             BlockAttributes = Obj.GetAttributes
                             RET_L_st = ""
-                            RET_L_st_TEXT = ""
-                            RET_L_st_MTEXT = ""
 
                             For Each objAttRef In BlockAttributes
                                 ' Only attribute references are joined. Anything else in the
@@ -478,8 +469,7 @@ Try
                         Else
                             If Opt_Ext_Zu.Checked = True And Chk_Zusin_Region.CheckState = CheckState.Checked Then
                                 ' Success continues the loop; False aborts with error 100_4.
-                                If Get_Region_Centroid(Obj, Lst_Centroid, Seido, FSeido, F_Matrix_jaid) <> False Then
-                                Else
+                                If Get_Region_Centroid(Obj, Lst_Centroid, Seido, FSeido, F_Matrix_jaid) = False Then
                                     ' ｴﾗｰの場合
                                     ErrNo = MsgBox("予期せぬエラーが発生しました、データの取得を中断します。" + vbCr + "ご迷惑をおかけして申し訳ございません。エラー「100_4」", MsgBoxStyle.Question, "エラーが発生しました")
                                     cancel1 = 1
