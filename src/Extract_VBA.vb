@@ -1979,7 +1979,7 @@ CatchErr:
                 out = out & "(vlax-curve-getdistatparam (vlax-ename->vla-object "
                 out = out & "(handent """ & Obj.Handle & Chr(34) & ")) "
                 out = out & "(vlax-curve-getendparam (vlax-ename->vla-object "
-                out = out & "(handent """ & Obj.Handle & Chr(34) & ")))))" & Chr(13)
+                out = out & "(handent """ & Obj.Handle & Chr(34) & ")))))" & vbCr
                 GetAutoVBA.Adoc.SendCommand(out)
                 L = GetAutoVBA.Adoc.getvariable("OFFSETDIST")
                 Return True
@@ -2035,7 +2035,7 @@ CatchErr:
         End If
 
         res = "Region "
-        res = res & "(handent """ & Obj.Handle & Chr(34) & ") " & Chr(13)
+        res = res & "(handent """ & Obj.Handle & Chr(34) & ") " & vbCr
 
         ' A pause of SleepMilliseconds comes between sending the command and reading the last
         ' created object.

@@ -86,9 +86,8 @@ Module FormSet
                 ' copies at once, exactly as copy_menu does.
                 If Form_main.mnu_set_copy.Checked = True Then   '外部貼り付けチェック
                     Beep()
-                    ' Style 1 + 32 is OK/Cancel with the question icon, and a return of 1 means
-                    ' OK. Cancel or closing the box skips the copy entirely.
-                    If MsgBox("選択範囲をクリップボードへコピーします、よろしいですか？", 1 + 32, "クリップボードへコピーの確認") = 1 Then
+                    ' Cancel or closing the box skips the copy entirely.
+                    If MsgBox("選択範囲をクリップボードへコピーします、よろしいですか？", MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "クリップボードへコピーの確認") = MsgBoxResult.Ok Then
                         Form_main.GridCpy(cControl)
                     End If
                 Else

@@ -29,8 +29,8 @@ Public Class Form_Ti
 
     Private Sub Combo_Ti_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Combo_Ti.KeyPress
 
-        ' Lets through only digits, backspace (Chr(8)) and the decimal point.
-        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) And e.KeyChar <> "." Then
+        ' Lets through only digits, backspace (vbBack) and the decimal point.
+        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> vbBack And e.KeyChar <> "." Then
             e.Handled = True
         End If
 

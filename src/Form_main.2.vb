@@ -110,34 +110,34 @@ Partial Class Form_main
         ''---------------------------------------------
         With Cmb_Scale
             .Items.Clear()
-            .Items.Add(CStr(1))
-            .Items.Add(CStr(2))
-            .Items.Add(CStr(3))
-            .Items.Add(CStr(4))
-            .Items.Add(CStr(5))
-            .Items.Add(CStr(10))
-            .Items.Add(CStr(20))
-            .Items.Add(CStr(30))
-            .Items.Add(CStr(40))
-            .Items.Add(CStr(50))
-            .Items.Add(CStr(60))
-            .Items.Add(CStr(70))
-            .Items.Add(CStr(80))
-            .Items.Add(CStr(90))
-            .Items.Add(CStr(100))
-            .Items.Add(CStr(200))
-            .Items.Add(CStr(300))
-            .Items.Add(CStr(400))
-            .Items.Add(CStr(500))
-            .Items.Add(CStr(600))
-            .Items.Add(CStr(700))
-            .Items.Add(CStr(800))
-            .Items.Add(CStr(900))
-            .Items.Add(CStr(1000))
-            .Items.Add(CStr(2000))
-            .Items.Add(CStr(3000))
-            .Items.Add(CStr(4000))
-            .Items.Add(CStr(5000))
+            .Items.Add("1")
+            .Items.Add("2")
+            .Items.Add("3")
+            .Items.Add("4")
+            .Items.Add("5")
+            .Items.Add("10")
+            .Items.Add("20")
+            .Items.Add("30")
+            .Items.Add("40")
+            .Items.Add("50")
+            .Items.Add("60")
+            .Items.Add("70")
+            .Items.Add("80")
+            .Items.Add("90")
+            .Items.Add("100")
+            .Items.Add("200")
+            .Items.Add("300")
+            .Items.Add("400")
+            .Items.Add("500")
+            .Items.Add("600")
+            .Items.Add("700")
+            .Items.Add("800")
+            .Items.Add("900")
+            .Items.Add("1000")
+            .Items.Add("2000")
+            .Items.Add("3000")
+            .Items.Add("4000")
+            .Items.Add("5000")
             ' The integer 1 becomes the text "1", matching the first item.
             .Text = 1
         End With
@@ -193,9 +193,7 @@ Partial Class Form_main
         End With
         ToolTip1.SetToolTip(Cmb_Maru, "計算貼り付け実行時の丸める数値を入力してください")
 
-        ' CheckState 1 is Checked and 0 is Unchecked. The same values are used throughout this
-        ' form.
-        Chk_Ext_ketu.CheckState = 1
+        Chk_Ext_ketu.CheckState = CheckState.Checked
 
 
         ' Each Checked = True below raises CheckedChanged, which runs Ext_cond_set. Load therefore
@@ -206,8 +204,8 @@ Partial Class Form_main
         ToolTip1.SetToolTip(Chk_PSort, "ポリライン頂点座標を縦へ時は縦へ、横へ時は横に整列します。")
         Opt_Ext_Row.Checked = True         '行選択
         Opt_Ext_Obj.Checked = True         'オブジェクト選択
-        Chk_Ext_Zuketu.CheckState = 1
-        Chk_Dim_Mea.CheckState = 0
+        Chk_Ext_Zuketu.CheckState = CheckState.Checked
+        Chk_Dim_Mea.CheckState = CheckState.Unchecked
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         '入力待機時間
@@ -244,7 +242,7 @@ Partial Class Form_main
         With mnu_set_copy       'メニューコピー
             ' The menu check mark mirrors the hidden checkbox state. mnu_set_copy_Click keeps the
             ' two in step afterwards.
-            If Chk_copy_ON.CheckState = 1 Then
+            If Chk_copy_ON.CheckState = CheckState.Checked Then
                 .Checked = True
             Else
                 .Checked = False
@@ -253,7 +251,7 @@ Partial Class Form_main
         End With
 
         With mnu_set_mixtext    'メニュー文字結合
-            If Chk_mixtext.CheckState = 1 Then
+            If Chk_mixtext.CheckState = CheckState.Checked Then
                 .Checked = True
             Else
                 .Checked = False
@@ -586,10 +584,10 @@ Partial Class Form_main
             ' disagree.
             If .Checked = True Then
                 .Checked = False
-                Chk_copy_ON.CheckState = 0
+                Chk_copy_ON.CheckState = CheckState.Unchecked
             Else
                 .Checked = True
-                Chk_copy_ON.CheckState = 1
+                Chk_copy_ON.CheckState = CheckState.Checked
             End If
 
         End With
@@ -603,10 +601,10 @@ Partial Class Form_main
 
             If .Checked = True Then
                 .Checked = False
-                Chk_mixtext.CheckState = 0
+                Chk_mixtext.CheckState = CheckState.Unchecked
             Else
                 .Checked = True
-                Chk_mixtext.CheckState = 1
+                Chk_mixtext.CheckState = CheckState.Checked
             End If
 
         End With

@@ -62,7 +62,7 @@ Partial Friend Class Form_main
 
 Err_:
         Beep()
-        Err43 = MsgBox("予期せぬエラーが発生しました、データ保存を中断します。" & Chr(13) & "ご迷惑をおかけして申し訳ございません。エラー「Err43」", vbQuestion, "エラーが発生しました")
+        Err43 = MsgBox("予期せぬエラーが発生しました、データ保存を中断します。" & vbCr & "ご迷惑をおかけして申し訳ございません。エラー「Err43」", vbQuestion, "エラーが発生しました")
 
     End Sub
 
@@ -148,7 +148,7 @@ Err_:
         Exit Sub
 Err_:
         Beep()
-        Err43 = MsgBox("予期せぬエラーが発生しました、データ読込みを中断します。" & Chr(13) & "ご迷惑をおかけして申し訳ございません。エラー「Err43」", vbQuestion, "エラーが発生しました")
+        Err43 = MsgBox("予期せぬエラーが発生しました、データ読込みを中断します。" & vbCr & "ご迷惑をおかけして申し訳ございません。エラー「Err43」", vbQuestion, "エラーが発生しました")
 
     End Sub
 
@@ -186,7 +186,7 @@ Err_:
 
         Dim buf As String
 
-        buf = InputBox("選択した範囲の列幅を変更します、新しい列幅を" & Chr(13) & Chr(10) & "入力してください。",
+        buf = InputBox("選択した範囲の列幅を変更します、新しい列幅を" & vbCrLf & "入力してください。",
                        "セル列幅変更", 70)
 
         ' Cancel and an empty entry both return "", leaving the widths unchanged.
