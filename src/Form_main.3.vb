@@ -404,7 +404,7 @@ line9:
                         End If
                     End If
 
-                    Grid(col_ok + Pb_col, row_ok + i).Value = Trim(jCols(iiii))
+                    Grid(col_ok + Pb_col, row_ok + i).Value = jCols(iiii)
                     Pb_col = Pb_col + 1
                 Next iiii
             Next ii
